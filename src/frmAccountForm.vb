@@ -94,7 +94,7 @@ Public Class frmAccountForm
                 lastYear = lastYear + 1
             End If
             lastStr = lastYear & "/" & lastMonth & "/01"
-            lastStr = DateAdd(DateInterval.Day, -1, lastStr)
+            lastStr = DateAdd(DateInterval.Day, -1, CDate(lastStr))
             lastMonth = CDate(lastStr).Month
             lastDay = CDate(lastStr).Day
 
@@ -112,7 +112,7 @@ Public Class frmAccountForm
             strToday = lastYear & "/" & monthStr & "/01"
 
             lastStr = Today.Year & "/" & Today.Month & "/01"
-            lastStr = DateAdd(DateInterval.Day, -1, lastStr)
+            lastStr = DateAdd(DateInterval.Day, -1, CDate(lastStr))
             lastMonth = CDate(lastStr).Month
             lastDay = CDate(lastStr).Day
 

@@ -146,7 +146,7 @@ Public Class frmAccountList
         ' Only the month is zero-padded. Month 3, day 5 gives "yyyy/03/5".
         Dim dtstrM As String = Month(Today)
         dtstrM = IIf(Len(dtstrM) < 2, "0" & dtstrM, dtstrM)
-        Dim dtstr As String = Year(Today) & "/" & dtstrM & "/" & Day(Today)
+        Dim dtstr As String = Year(Today) & "/" & dtstrM & "/" & DateAndTime.Day(Today)
 
         Try
             'コネクション生成・接続

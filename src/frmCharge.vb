@@ -90,7 +90,7 @@ Public Class frmCharge
             End If
             dayTo = curyear & "/" & curmonth & "/01"
 
-            dayTo = DateAdd(DateInterval.Day, -1, dayTo)
+            dayTo = DateAdd(DateInterval.Day, -1, CDate(dayTo))
             curmonth = CType(dayTo, Date).Month
             sday = CType(dayTo, Date).Day
 
@@ -112,7 +112,7 @@ Public Class frmCharge
             strToday = curyear & "/" & dayfrom & "/01"
             dayTo = Today.Year & "/" & Today.Month & "/01"
 
-            dayTo = DateAdd(DateInterval.Day, -1, dayTo)
+            dayTo = DateAdd(DateInterval.Day, -1, CDate(dayTo))
             curmonth = CType(dayTo, Date).Month
             sday = CType(dayTo, Date).Day
 

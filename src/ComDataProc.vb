@@ -50,6 +50,7 @@ Public Class ComDataProc
             cn.Close()
             'キーワードから１つ削除
             DelKeyWorld()
+            Return True
         Catch ex As Exception
             If Not cn Is Nothing Then
                 cn.Close()
@@ -68,7 +69,7 @@ Public Class ComDataProc
             '結果セットを取得する
             Dim dr As OleDbDataReader = cmd.ExecuteReader()
             If dr.Read Then
-                If dr(0) > 0 Then
+                If dr(0) > 100 Then
                     blnResult = True
                 End If
             End If
@@ -303,6 +304,7 @@ Public Class ComDataProc
             Next
             cmd.Parameters.AddWithValue("@p10", parmAry(10))
             cmd.ExecuteNonQuery()
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return False
@@ -923,7 +925,6 @@ Public Class ComDataProc
                     cmd.Transaction.Rollback()
                     Return "webデータ同期できません"
                 End If
-                DelWebDate(1)
             End If
             cmd.Transaction.Commit()
             Return strErr
@@ -940,7 +941,7 @@ Public Class ComDataProc
     Private Function DelWebDate(ByVal id As Integer) As Boolean
         Try
             Dim strUrl As String
-            strUrl = "http://www.account-sync.example/w/ws/listDel.php"
+            strUrl = My.Settings.OnlineServiceUrl & "listDel.php"
             Dim wc As New WebClient
             Dim ps As New NameValueCollection
             ps.Add("a", My.Settings.email)

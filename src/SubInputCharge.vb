@@ -41,7 +41,7 @@ Public Class SubInputCharge
             'オンライン登録に使うサーバ
             Dim url As String
 
-            url = "https://accounts.example/w/ws/upuseramount.php"
+            url = My.Settings.OnlineServiceUrl & "upuseramount.php"
             ' Adds TLS 1.2 to the protocols already enabled without removing any; this setting
             ' applies to the whole process.
             System.Net.ServicePointManager.SecurityProtocol = System.Net.ServicePointManager.SecurityProtocol Or System.Net.SecurityProtocolType.Tls12

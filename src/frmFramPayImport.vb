@@ -585,7 +585,7 @@ Public Class frmFramPayImport
 
                 Dim w As New System.Net.WebClient
 
-                w.DownloadFile("http://www.sample-host.example/w/ws/list.php?a=" & email & "&b=" & password, f)
+                w.DownloadFile(My.Settings.OnlineServiceUrl & "list.php?a=" & email & "&b=" & password, f)
 
             End If
 

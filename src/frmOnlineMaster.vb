@@ -54,7 +54,7 @@ Public Class frmOnlineMaster
         Dim dao As New ComDataProc
 
         ''項目列の数値以上(オンラインマスターは0,1のみ)
-        If j > 1 Then
+        If j > 1 And j < 12 Then
 
             ''『項目』の選択
             If i = 0 Then
@@ -137,7 +137,7 @@ Public Class frmOnlineMaster
         Dim dao As New ComDataProc
 
         ''項目列の数値以上(オンラインマスターは0,1のみ)
-        If j > 1 Then
+        If j > 1 And j < 12 Then
             ''「項目」削除
             If dao.UpdateOnlineItemMaster(DataGridView1.Rows(i).Cells(0).Value, j / 2, 0) Then
                 DataGridView1.Rows(i).Cells(j).Value = ""
@@ -150,7 +150,7 @@ Public Class frmOnlineMaster
 
     Private Function UpdateWebDate(ByVal table As String, ByVal name As String, ByVal id As Integer, ByVal kubun As String) As Boolean
         Try
-            Dim url As String = "https://www.housebook.example/w/ws/upmaster.php"
+            Dim url As String = My.Settings.OnlineServiceUrl & "upmaster.php"
             Dim wc As New System.Net.WebClient()
             'クエリ文字列を指定
             Dim qs As New System.Collections.Specialized.NameValueCollection()

@@ -67,7 +67,7 @@ Public Class frmOnlineUser
         Try
             'WebClientオブジェクトの作成
             Dim uri As String
-            uri = "https://sync.example/w/ws/upuser.php"
+            uri = My.Settings.OnlineServiceUrl & "upuser.php"
             Dim wc As New WebClient()
             Dim q As New System.Collections.Specialized.NameValueCollection
             q.Add("a", My.Settings.email)
@@ -76,7 +76,6 @@ Public Class frmOnlineUser
             q.Add("w", webpass)
             q.Add("n", name)
             q.Add("s", id)
-            q.Add("n", name)
             Dim b As Byte()
             b = wc.UploadValues(uri, q)
             wc.Dispose()

@@ -91,6 +91,15 @@ Namespace My
                 Me("pass") = value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.sample-host.example/w/ws/")> _
+        Public ReadOnly Property OnlineServiceUrl() As String
+            Get
+                Return CType(Me("OnlineServiceUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

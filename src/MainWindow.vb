@@ -551,7 +551,7 @@ Partial Public Class MainWindow
             ' An empty kubun prints directly. The preview handler passes "V" instead.
             uc.SetKubun("")
             uc.btnPrint_Click(sender, e)
-        ElseIf strActiveControlName = "frmImcomeAndPay" Then
+        ElseIf strActiveControlName = "frmIncomeAndPay" Then
             Dim uc As New frmIncomeAndPay
             uc = frm
             uc.SetKubun("")
@@ -603,7 +603,7 @@ Partial Public Class MainWindow
             uc.SetKubun("V")
 
             uc.btnPrint_Click(sender, e)
-        ElseIf strActiveControlName = "frmImcomeAndPay" Then
+        ElseIf strActiveControlName = "frmIncomeAndPay" Then
             Dim uc As New frmIncomeAndPay
             uc = frm
             uc.SetKubun("V")

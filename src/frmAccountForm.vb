@@ -736,7 +736,7 @@ Public Class frmAccountForm
                                     str = DataGridView1.Columns(i).HeaderText
                                     ' Column 0 is hidden, so visible columns 1 to 4 land in table
                                     ' columns 0 to 3. The detail grid uses columns 4 to 7.
-                                    PrintControl1.SetTableCellText("Table1", j + 2, i - 1, str)
+                                    PrintControl1.SetTableCellText("Table1", j + 1, i - 1, str)
                                 End If
                             Next
 
@@ -765,7 +765,7 @@ Public Class frmAccountForm
                                 If DataGridView3.Columns(m).Visible = True Then
 
                                     str = DataGridView3.Columns(m).HeaderText
-                                    PrintControl1.SetTableCellText("Table1", k + 2, m + 4, str)
+                                    PrintControl1.SetTableCellText("Table1", k + 1, m + 4, str)
                                 End If
                             Next
                         End If
@@ -818,7 +818,7 @@ Public Class frmAccountForm
                                 If DataGridView2.Columns(iCol).Visible = True Then
 
                                     str = DataGridView2.Columns(iCol).HeaderText
-                                    PrintControl1.SetTableCellText("Table1", j + 2, iCol - 1, str)
+                                    PrintControl1.SetTableCellText("Table1", j + 1, iCol - 1, str)
                                 End If
                             Next
 

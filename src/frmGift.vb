@@ -319,7 +319,7 @@ Public Class frmGift
 
                 ' iGridRow is kept between PrintPage calls, so each page carries on from the row
                 ' where the previous page stopped. btnPrint_Click resets it to 0 before printing.
-                While iGridRow < DataGridView1.Rows.Count - 1
+                While iGridRow <= DataGridView1.Rows.Count - 1
                     iColPrint = 1
                     ' The header row is written only while iGridRow is 0, which means only on the
                     ' first page.
@@ -337,13 +337,7 @@ Public Class frmGift
                         Next iiCol
                     End If
                     strPrint = ""
-                    iGridRow = iGridRow + 1
                     iPrintRow = iPrintRow + 1
-
-
-                    If iGridRow = CONSTPAGE Then
-                        Exit While
-                    End If
 
                     'データセット設定
                     iColPrint = 1
@@ -362,7 +356,11 @@ Public Class frmGift
                         End If
 
                     Next iiCol
+                    iGridRow = iGridRow + 1
 
+                    If iPrintRow = CONSTPAGE Then
+                        Exit While
+                    End If
                 End While
                 iPageNumber = iPageNumber - 1
             End If

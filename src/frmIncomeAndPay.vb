@@ -924,7 +924,7 @@ Public Class frmIncomeAndPay
                                 sru = DataGridView3.Columns(Fld).HeaderText
                                 ' The table column is the index among visible columns only,
                                 ' counted from 0, so hidden columns 0 and 11 leave no gaps.
-                                PrintControl1.SetTableCellText("Table1", Record + 1, CInt(j) - 1, sru)
+                                PrintControl1.SetTableCellText("Table1", Record, CInt(j) - 1, sru)
                                 j += 1
                             End If
                         Next

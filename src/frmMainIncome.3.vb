@@ -112,9 +112,9 @@ Partial Public Class frmMainIncome
 
             End If
 
-            If txtC2Name.Text <> "" Then
+            If txtC2Namesub.Text <> "" Then
                 sSQL = sSQL & " AND M21.c2 = ?"
-                prms.Add(CInt(txtC2.Text))
+                prms.Add(CInt(txtC2sub.Text))
             End If
 
             If txtC3sub.Text <> "" Then
@@ -122,7 +122,7 @@ Partial Public Class frmMainIncome
                 prms.Add(txtC3sub.Text)
             End If
 
-            If txtC9.Text <> "" Then
+            If txtC9sub.Text <> "" Then
                 sSQL = sSQL & " AND M21.c9 = ?"
                 prms.Add(txtC9sub.SelectedValue)
             End If

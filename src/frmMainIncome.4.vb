@@ -246,7 +246,7 @@ Partial Public Class frmMainIncome
             '集計
             Call SetReportFile()
         ElseIf strTb = "tbSalary" Then
-            Count = DataGridView5.Rows.Count
+            Count = DataGridView5.Rows.Count + DataGridView3.Rows.Count + DataGridView4.Rows.Count + 5
             If chkFistHalf2.Checked And chkLaterHalf2.Checked Then
                 strReport = "Report\FramPayA4.rpr"
             Else
@@ -303,7 +303,7 @@ Partial Public Class frmMainIncome
                     PrintControl1.SetText("ProductName", "内訳内容：" & txtC3.Text)
 
                     PrintControl1.SetText("Account", "入金口座：" & cmbC12.Text)
-                    PrintControl1.SetText("Vender", "取引先：" & txtC9.SelectedText)
+                    PrintControl1.SetText("Vender", "取引先：" & txtC9.Text)
 
                     While iReport <= DataGridView1.Rows.Count - 1
                         strbuf = ""
@@ -365,7 +365,7 @@ Partial Public Class frmMainIncome
                     PrintControl1.SetText("PrintDay", Today.ToString.Substring(0, 10) & TimeOfDay.ToString.Substring(10))
 
                     '見出しの設定
-                    PrintControl1.SetText("Title", TabControl1.TabPages(0).Text)
+                    PrintControl1.SetText("Title", TabControl1.TabPages(1).Text)
 
                     '条件の設定
                     PrintControl1.SetText("Year", txtYear.Value.ToString & "年")
@@ -373,12 +373,12 @@ Partial Public Class frmMainIncome
                     PrintControl1.SetText("FistHalf", IIf(chkFistHalf.Checked, "1～6月■", "1～6月□"))
                     PrintControl1.SetText("LaterHalf", IIf(chkLaterHalf.Checked, "7～12月■", "7～12月□"))
 
-                    PrintControl1.SetText("Bunrui", "分類項目：" & txtC2Name.Text)
+                    PrintControl1.SetText("Bunrui", "分類項目：" & txtC2Namesub.Text)
 
-                    PrintControl1.SetText("ProductName", "内訳内容：" & txtC3.Text)
+                    PrintControl1.SetText("ProductName", "内訳内容：" & txtC3sub.Text)
 
-                    PrintControl1.SetText("Account", "入金口座：" & cmbC12.Text)
-                    PrintControl1.SetText("Vender", "取引先：" & txtC9.SelectedText)
+                    PrintControl1.SetText("Account", "入金口座：" & cmbC12sub.Text)
+                    PrintControl1.SetText("Vender", "取引先：" & txtC9sub.Text)
 
                     While iReport <= DataGridView2.Rows.Count - 1
                         strbuf = ""
@@ -466,10 +466,10 @@ Partial Public Class frmMainIncome
                 PrintControl1.SetText("Title", TabControl1.TabPages(2).Text)
 
                 '条件の設定
-                PrintControl1.SetText("Year", txtYear.Value.ToString & "年")
+                PrintControl1.SetText("Year", txtYear2.Value.ToString & "年")
 
-                PrintControl1.SetText("FistHalf", IIf(chkFistHalf.Checked, "1～6月■", "1～6月□"))
-                PrintControl1.SetText("LaterHalf", IIf(chkLaterHalf.Checked, "7～12月■", "7～12月□"))
+                PrintControl1.SetText("FistHalf", IIf(chkFistHalf2.Checked, "1～6月■", "1～6月□"))
+                PrintControl1.SetText("LaterHalf", IIf(chkLaterHalf2.Checked, "7～12月■", "7～12月□"))
 
                 If iListHeader = 0 Then
                     ' The summary grid is written in one go with no page limit. Its header goes to

@@ -88,11 +88,11 @@ Partial Public Class frmMainIncome
         frm.p_aryBl = aryBl
         ' 0 is the whole year, 1 the first half and 2 the later half. With neither box checked,
         ' P_Month is left unset.
-        If chkFistHalf.Checked And chkLaterHalf.Checked Then
+        If chkFistHalf2.Checked And chkLaterHalf2.Checked Then
             frm.P_Month = 0 '年
-        ElseIf chkFistHalf.Checked Then
+        ElseIf chkFistHalf2.Checked Then
             frm.P_Month = 1 '上期
-        ElseIf chkLaterHalf.Checked Then
+        ElseIf chkLaterHalf2.Checked Then
             frm.P_Month = 2 '下期
         End If
         ' The chart is labelled with the caption of the first tab.
@@ -345,18 +345,18 @@ Partial Public Class frmMainIncome
                 ' To value. The parameter names play no part in matching.
                 mySelectQuery.Append(" AND M21.c7 >= ?")
                 mySelectQuery.Append(" AND M21.c7 < ?")
-                sFrom = txtYear.Text & "/01/01"
-                sTo = CStr(CDbl(txtYear.Text) + 1) & "/01/01"
+                sFrom = txtYear2.Text & "/01/01"
+                sTo = CStr(CDbl(txtYear2.Text) + 1) & "/01/01"
             ElseIf chkFistHalf2.Checked Then
                 mySelectQuery.Append(" AND M21.c7 >= ?")
                 mySelectQuery.Append(" AND M21.c7 < ?")
-                sFrom = txtYear.Text & "/01/01"
-                sTo = txtYear.Text & "/07/01"
+                sFrom = txtYear2.Text & "/01/01"
+                sTo = txtYear2.Text & "/07/01"
             ElseIf chkLaterHalf2.Checked Then
                 mySelectQuery.Append(" AND M21.c7 >= ?")
                 mySelectQuery.Append(" AND M21.c7 < ?")
-                sFrom = txtYear.Text & "/07/01"
-                sTo = CStr(CDbl(txtYear.Text) + 1) & "/01/01"
+                sFrom = txtYear2.Text & "/07/01"
+                sTo = CStr(CDbl(txtYear2.Text) + 1) & "/01/01"
             End If
             mySelectQuery.Append(" AND M21.c13=s.itemid")
             mySelectQuery.Append(" AND s.itemname=sm.c1")

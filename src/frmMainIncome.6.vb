@@ -69,22 +69,22 @@ Partial Public Class frmMainIncome
             sql.Append(" WHERE M21.c13 > 0")
 
             If Me.chkFistHalf2.Checked = True And Me.chkLaterHalf2.Checked = True Then
-                sDateFrom = Me.txtYear.Text & "/01/01"
+                sDateFrom = Me.txtYear2.Text & "/01/01"
                 ' Text + 1 converts the year to a number before concatenating, so "2023" gives
                 ' "2024/01/01".
-                sDateTo = Me.txtYear.Text + 1 & "/01/01"
+                sDateTo = Me.txtYear2.Text + 1 & "/01/01"
                 ' The range compares strings, so it holds only while c7 is stored as zero-padded
                 ' "yyyy/MM/dd". The upper bound is exclusive: the first day of the next period.
                 sql.Append(" AND M21.c7 >= ?")
                 sql.Append(" AND M21.c7 < ?")
             ElseIf Me.chkFistHalf2.Checked = True Then
-                sDateFrom = Me.txtYear.Text & "/01/01"
-                sDateTo = Me.txtYear.Text & "/07/01"
+                sDateFrom = Me.txtYear2.Text & "/01/01"
+                sDateTo = Me.txtYear2.Text & "/07/01"
                 sql.Append(" AND M21.c7 >= ?")
                 sql.Append(" AND M21.c7 < ?")
             ElseIf Me.chkLaterHalf2.Checked = True Then
-                sDateFrom = Me.txtYear.Text & "/07/01"
-                sDateTo = Me.txtYear.Text + 1 & "/01/01"
+                sDateFrom = Me.txtYear2.Text & "/07/01"
+                sDateTo = Me.txtYear2.Text + 1 & "/01/01"
                 sql.Append(" AND M21.c7 >= ?")
                 sql.Append(" AND M21.c7 < ?")
             End If

@@ -1109,20 +1109,20 @@ Public Class frmYearList
         frm.ShowDialog()
     End Sub
 
-    Private Sub DataGridView2_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView2.CellMouseDoubleClick
+    Private Sub DataGridView4_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView4.CellMouseDoubleClick
 
         Dim ary As New ArrayList
         ' Month headers reduce to a two-digit month, "3月合計" to "03" and "10月合計" to "10". The
         ' comparison keeps the handler to those columns.
-        Dim currentClmn As String = DataGridView2.Columns(DataGridView2.CurrentCell.ColumnIndex).HeaderText.Replace("月合計", "").PadLeft(2, "0")
+        Dim currentClmn As String = DataGridView4.Columns(DataGridView4.CurrentCell.ColumnIndex).HeaderText.Replace("月合計", "").PadLeft(2, "0")
         If currentClmn > "12" Or currentClmn < "01" Then
             Exit Sub
         End If
 
-        Dim DS As DataTable = CType(DataGridView2.DataSource, DataTable)
+        Dim DS As DataTable = CType(DataGridView4.DataSource, DataTable)
         ' Column 1 of the bound table is the category key, the first filter value of the detail
         ' query.
-        ary.Add(DS.Rows(DataGridView2.CurrentRow.Index)(1))  '項目コード
+        ary.Add(DS.Rows(DataGridView4.CurrentRow.Index)(1))  '項目コード
         Dim today As Date = CDate(txtYear.Text & "/" & currentClmn & "/01")
         ' DateAdd rolls December into January of the next year, so the end bound for month 12 of
         ' 2008 is 2009/01/01.

@@ -80,6 +80,14 @@ Public Module Ui
         Answer(Sub(f) f.DialogResult = result)
     End Sub
 
+    ''' <summary>The next modal dialog is a print preview: closed once it has drawn its pages.</summary>
+    Public Sub AnswerPreview()
+        Answer(Sub(f)
+                   Pump(500)
+                   f.Close()
+               End Sub)
+    End Sub
+
     ''' <summary>Lets the forms handle their pending messages.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
@@ -99,6 +107,8 @@ Public Module Ui
     End Function
 
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
+        ' A dialog that has closed may be shown again (a page keeps its preview dialog).
+        handled.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
                 handled.Add(f)

@@ -43,10 +43,10 @@ Public Class frmMainInput
 
     Private Sub frmMainInput_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            QueryMainDv3()
-            QueryMainDv4()
-            QueryMainDv5()
-            QueryMainDv6()
+            SetCombo(cmbC12, "SELECT c1,c2 FROM M3 where c20='40' Order by c5")      '支払口座
+            SetCombo(cmbC9, "SELECT id,name FROM M4 where kubun='V' Order by disporder")  '購入先
+            SetCombo(cmbC10, "SELECT c1,c2 FROM M3 where c20='30' Order by c5")      '単位
+            SetCombo(cmbC8, "SELECT id,name FROM M4 where kubun='F' Order by disporder")  '利用者
         Catch ex As Exception
             MessageBox.Show(ex.Message, "エラー通知")
         End Try
@@ -82,69 +82,23 @@ Public Class frmMainInput
     End Sub
 
 #Region "Master"
-    '支払口座
-    Private Sub QueryMainDv3()
+    ''' <summary>
+    ''' マスターの一覧をコンボボックスに設定する（表示は名称、値は ID）
+    ''' </summary>
+    Private Sub SetCombo(ByVal cmb As ComboBox, ByVal strSql As String)
         Dim alProdDtl As New ArrayList
         Dim cn As New OleDbConnection(CONNSTRING)
         cn.Open()
-        Dim cmd1 As New OleDbCommand("SELECT c1,c2 FROM M3 where c20='40' Order by c5", cn)
+        Dim cmd1 As New OleDbCommand(strSql, cn)
         Dim dr As OleDbDataReader = cmd1.ExecuteReader
         While dr.Read()
             alProdDtl.Add(New ArrayListC(dr.Item(1), dr.Item(0)))
         End While
         dr.Close()
         cn.Close()
-        cmbC12.DataSource = alProdDtl
-        cmbC12.DisplayMember = "LongName"
-        cmbC12.ValueMember = "ShortName"
-    End Sub
-    '購入先
-    Private Sub QueryMainDv4()
-        Dim alProdDtl As New ArrayList
-        Dim cn As New OleDbConnection(CONNSTRING)
-        cn.Open()
-        Dim cmd1 As New OleDbCommand("SELECT id,name FROM M4 where kubun='V' Order by disporder", cn)
-        Dim dr As OleDbDataReader = cmd1.ExecuteReader
-        While dr.Read()
-            alProdDtl.Add(New ArrayListC(dr.Item(1), dr.Item(0)))
-        End While
-        dr.Close()
-        cn.Close()
-        cmbC9.DataSource = alProdDtl
-        cmbC9.DisplayMember = "LongName"
-        cmbC9.ValueMember = "ShortName"
-    End Sub
-    '単位
-    Private Sub QueryMainDv5()
-        Dim alProdDtl As New ArrayList
-        Dim cn As New OleDbConnection(CONNSTRING)
-        cn.Open()
-        Dim cmd1 As New OleDbCommand("SELECT c1,c2 FROM M3 where c20='30' Order by c5", cn)
-        Dim dr As OleDbDataReader = cmd1.ExecuteReader
-        While dr.Read()
-            alProdDtl.Add(New ArrayListC(dr.Item(1), dr.Item(0)))
-        End While
-        dr.Close()
-        cn.Close()
-        cmbC10.DataSource = alProdDtl
-        cmbC10.DisplayMember = "LongName"
-        cmbC10.ValueMember = "ShortName"
-    End Sub
-    '利用者
-    Private Sub QueryMainDv6()
-        Dim alProdDtl As New ArrayList
-        Dim cn As New OleDbConnection(CONNSTRING)
-        cn.Open()
-        Dim cmd1 As New OleDbCommand("SELECT id,name FROM M4 where kubun='F' Order by disporder", cn)
-        Dim dr As OleDbDataReader = cmd1.ExecuteReader
-        While dr.Read()
-            alProdDtl.Add(New ArrayListC(dr.Item(1), dr.Item(0)))
-        End While
-        dr.Close()
-        cn.Close()
-        cmbC8.DataSource = alProdDtl
-        cmbC8.DisplayMember = "LongName"
-        cmbC8.ValueMember = "ShortName"
+        cmb.DataSource = alProdDtl
+        cmb.DisplayMember = "LongName"
+        cmb.ValueMember = "ShortName"
     End Sub
 #End Region
 

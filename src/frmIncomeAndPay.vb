@@ -719,7 +719,7 @@ Public Class frmIncomeAndPay
         DataGridView3.Columns(i).Width = 108
 
         i += 1
-        DataGridView3.Columns(i).Width = 0
+        DataGridView3.Columns(i).Width = DataGridView3.Columns(i).MinimumWidth
 
         DataGridView3.ReadOnly = True
         ' i ends at 11 here, so sorting is turned off on all 12 columns and the total row always

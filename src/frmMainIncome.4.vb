@@ -695,7 +695,7 @@ PageEnd:
         If keyData = Keys.Delete AndAlso DataGridView1.ContainsFocus AndAlso DataGridView1.CurrentRow IsNot Nothing Then
             Dim ev As New DataGridViewRowCancelEventArgs(DataGridView1.CurrentRow)
             DataGridView1_UserDeletingRow(DataGridView1, ev)
-            If Not ev.Cancel Then DataGridView1.Rows.Remove(ev.Row)
+            If Not ev.Cancel Then CType(ev.Row.DataBoundItem, DataRowView).Delete()
             Return True
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)

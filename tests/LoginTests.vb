@@ -5,9 +5,10 @@ Public Class LoginTests
     <Fact>
     Public Sub FirstStartCopiesTheDatabasesIntoTheDataFolder()
         Dim root As String = Path.Combine(Path.GetTempPath(), "hkab-tests", Guid.NewGuid.ToString("N"))
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\melnedor\ACCOUNTBOOK_2005", False)
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HouseKeepAccountBook2008.exe") & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("HKAB_DATADIR") = Path.Combine(root, "Data", "Data")
+        ' Its own home: a registry of its own, so that this start is a first start.
+        info.EnvironmentVariables("HOME") = root
         Using program As Process = Process.Start(info)
             Dim until As Date = Now.AddSeconds(60)
             Do Until File.Exists(Path.Combine(root, "Scheduler.mdb")) OrElse Now > until

@@ -57,13 +57,13 @@ Public Class frmAccountForm
     End Sub
 
     ''' <summary>
-    ''' txtPlanYear is a NumericUpDown with a Maximum of 2050, so setting its Text to the current
+    ''' txtPlanYear is a NumericUpDown with a Maximum of 2050, so setting its Value to the current
     ''' year only works while the year is within that range.
     ''' </summary>
     Private Sub SetYear()
         strYear = Today.Year
         strMonth = Today.Month
-        txtPlanYear.Text = strYear
+        txtPlanYear.Value = strYear
     End Sub
 
     ''' <summary>

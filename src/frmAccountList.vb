@@ -71,6 +71,7 @@ Public Class frmAccountList
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
         Dim bCommitflg As Boolean
         Dim iCheck As DataSet = New DataSet
         Dim iCheckDt As DataTable = CType(DataGridView1.DataSource, DataTable)

@@ -61,7 +61,7 @@ Public Class frmCharge
     Private Sub SetYear()
         strYear = Today.Year
         strMonth = Today.Month
-        txtYear.Text = strYear
+        txtYear.Value = strYear
         chkLaterHalf.Checked = True
         chkFistHalf.Checked = True
     End Sub

@@ -45,7 +45,7 @@ Public Class frmFramPay
         strYear = Today.Year()
         intMonth = Today.Month()
 
-        txtYear.Text = strYear
+        txtYear.Value = strYear
         '7月以降は下期、6月までは上期
         If intMonth > 6 Then
             chkLaterHalf.Checked = True
@@ -990,18 +990,8 @@ Public Class frmFramPay
         End If
     End Sub
 
-    ''' <summary>
-    ''' Del on the detail grid asks before deleting (UserDeletingRow). Mono's grid deletes on Del
-    ''' without raising that event, so the key is taken here and the event's handler run first.
-    ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        If keyData = Keys.Delete AndAlso DataGridView1.ContainsFocus AndAlso DataGridView1.CurrentRow IsNot Nothing Then
-            Dim ev As New DataGridViewRowCancelEventArgs(DataGridView1.CurrentRow)
-            DataGridView1_UserDeletingRow(DataGridView1, ev)
-            If Not ev.Cancel Then CType(ev.Row.DataBoundItem, DataRowView).Delete()
-            Return True
-        End If
-        Return MyBase.ProcessCmdKey(msg, keyData)
+        Return ProcessDeleteKey(DataGridView1, keyData, AddressOf DataGridView1_UserDeletingRow) OrElse MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
     '-- グラフ表示

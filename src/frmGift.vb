@@ -419,4 +419,8 @@ Public Class frmGift
         comDbPro.DelGift(DataGridView1.CurrentRow.Cells(0).Value)
 
     End Sub
+
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        Return ProcessDeleteKey(DataGridView1, keyData, AddressOf DataGridView1_UserDeletingRow) OrElse MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 End Class

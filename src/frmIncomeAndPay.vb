@@ -79,7 +79,7 @@ Public Class frmIncomeAndPay
         strMonth = Today.Month
 
         ' Setting the year box to the current year here lets the first query run for this year.
-        txtPlanYear.Text = strYear
+        txtPlanYear.Value = strYear
     End Sub
 
     Private Sub SetDate()

@@ -70,6 +70,7 @@ Public Class frmItemUnit
 
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
         Dim bTrans As Boolean
         Dim myDs As New DataSet
         Dim dtbl As DataTable = CType(DataGridView1.DataSource, DataTable)

@@ -43,8 +43,8 @@ Partial Public Class frmMainIncome
         strYear = Today.Year()
         intMonth = Today.Month()
 
-        txtYear.Text = strYear
-        txtYear2.Text = strYear
+        txtYear.Value = strYear
+        txtYear2.Value = strYear
         ' Months 7 to 12 pick the later half and months 1 to 6 the first half; the checkboxes on
         ' both tabs are kept in step.
         If intMonth > 6 Then

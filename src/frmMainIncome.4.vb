@@ -687,18 +687,8 @@ PageEnd:
         End If
     End Sub
 
-    ''' <summary>
-    ''' Del on the detail grid asks before deleting (UserDeletingRow). Mono's grid deletes on Del
-    ''' without raising that event, so the key is taken here and the event's handler run first.
-    ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        If keyData = Keys.Delete AndAlso DataGridView1.ContainsFocus AndAlso DataGridView1.CurrentRow IsNot Nothing Then
-            Dim ev As New DataGridViewRowCancelEventArgs(DataGridView1.CurrentRow)
-            DataGridView1_UserDeletingRow(DataGridView1, ev)
-            If Not ev.Cancel Then CType(ev.Row.DataBoundItem, DataRowView).Delete()
-            Return True
-        End If
-        Return MyBase.ProcessCmdKey(msg, keyData)
+        Return ProcessDeleteKey(DataGridView1, keyData, AddressOf DataGridView1_UserDeletingRow) OrElse MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
     Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

@@ -421,6 +421,7 @@ Public Class frmMasterCatg
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
         Dim i As Integer
         Dim iResult As Boolean
         Dim dsretrieved As New DataSet

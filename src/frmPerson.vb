@@ -227,7 +227,7 @@ Public Class frmPerson
     End Sub
 #End Region
 
-    Private Sub dtpBirthDate_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpBirthDate.TextChanged
+    Private Sub dtpBirthDate_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpBirthDate.ValueChanged
         If dtpBirthDate.Text <> "" Then
 
             Dim iAge As Integer = 0
@@ -259,6 +259,7 @@ Public Class frmPerson
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
 #Region "グリッドを更新"
         Dim NewDs As New DataSet
         Dim MyTable As DataTable

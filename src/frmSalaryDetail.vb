@@ -83,6 +83,7 @@ Public Class frmSalaryDetail
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
         Dim blaModify As Boolean
 
         Dim ds As New DataSet

@@ -73,6 +73,7 @@ Public Class frmSalaryDetail2
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
         Dim iCount As Integer
         Dim strSQL As String
         Dim cmd As OleDbCommand

@@ -193,6 +193,7 @@ Public Class frmVender
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
 
         Dim res As Boolean
         Dim dsCA As New DataSet

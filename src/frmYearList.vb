@@ -90,7 +90,7 @@ Public Class frmYearList
     Private Sub SetYear()
         strYear = CStr(Today.Year)
         strMonth = CStr(Today.Month)
-        txtYear.Text = strYear
+        txtYear.Value = strYear
         chkLaterHalf.Checked = True
         chkFistHalf.Checked = True
     End Sub
@@ -855,7 +855,7 @@ Public Class frmYearList
             sqlCmd = sqlCmd & " WHERE M2.c2 = M3.c1 AND M3.c20 ='1' "
             ' Only the literal "総合計" drops the category condition; any other value is concatenated
             ' as the category key.
-            If Not parmAryLst(0) = "総合計" Then
+            If Not CStr(parmAryLst(0)) = "総合計" Then
                 sqlCmd = sqlCmd & " AND M2.c2 = " & parmAryLst(0)
             End If
             sqlCmd = sqlCmd & " AND M2.c7 >= '" & parmAryLst(1) & "'"
@@ -1115,7 +1115,7 @@ Public Class frmYearList
         ' Month headers reduce to a two-digit month, "3月合計" to "03" and "10月合計" to "10". The
         ' comparison keeps the handler to those columns.
         Dim currentClmn As String = DataGridView4.Columns(DataGridView4.CurrentCell.ColumnIndex).HeaderText.Replace("月合計", "").PadLeft(2, "0")
-        If currentClmn > "12" Or currentClmn < "01" Then
+        If currentClmn > "12" Or currentClmn < "01" Or Not IsNumeric(currentClmn) Then
             Exit Sub
         End If
 
@@ -1376,16 +1376,17 @@ Public Class frmYearList
 
         ' The grids are queried again so the printout reflects the current filter settings.
         btnQuery_Click(sender, e)
-        Dim DataCount As Integer = DataGridView2.Rows.Count  '収入件数
+        Dim DataCount As Integer = DataGridView2.Rows.Count + 2  '収入件数
         DataCount += DataGridView1.Rows.Count + 1
-        DataCount += DataGridView4.Rows.Count + 1
+        DataCount += DataGridView4.Rows.Count + 2
         SetReportFile()
         If DataCount = 0 Then Return
         If DataCount > 0 Then
             ' The page count is fixed before printing: one page per started block of CONSTPAGE
-            ' lines, counting one extra line each for the summary and pay grids. With 10 income, 3
-            ' summary and 20 pay rows, DataCount is 35, giving 35 \ 25 + 1 = 2 pages.
-            iPageNumber = DataCount \ CONSTPAGE + 1
+            ' lines, counting each grid's header line and the blank line before the income and pay
+            ' grids. With 10 income, 3 summary and 20 pay rows, DataCount is 38, giving
+            ' 37 \ 25 + 1 = 2 pages.
+            iPageNumber = (DataCount - 1) \ CONSTPAGE + 1
         End If
         ' "V" set through SetKubun opens a preview; any other value, including none, prints at
         ' once.

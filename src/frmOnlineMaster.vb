@@ -209,6 +209,7 @@ Public Class frmOnlineMaster
 
         ''テーブルにオリジナルをコピー
         etsTable = CType(DataGridView1.DataSource, DataTable)
+        Me.BindingContext(etsTable).EndCurrentEdit()
         ' Uploads read this copy, so the grid can be reloaded without affecting the loop.
         etsData = etsTable.Copy()
 

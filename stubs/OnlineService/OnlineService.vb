@@ -1,5 +1,6 @@
 ' Stand-in for the online household-book service that the program reaches through the setting
-' OnlineServiceUrl: list.php, listDel.php, upmaster.php and upuser.php, answered on 127.0.0.1.
+' OnlineServiceUrl: list.php, listDel.php, upmaster.php, upuser.php and upuseramount.php,
+' answered on 127.0.0.1.
 ' Usage: OnlineService.exe <port> <folder>. Its state is kept in plain files in <folder>:
 '   accounts.csv         e-mail,password (one account a line; written by a person or a test)
 '   entries/<e-mail>.csv id,buyer,category,item,unit,count,price,vendor,account,comment,date
@@ -7,6 +8,7 @@
 '                        person or a test; list.php sends them as Shift_JIS, listDel.php removes)
 '   master.csv           account,tab,id,name (written by upmaster.php)
 '   users.csv            account,member id,e-mail,password,name (written by upuser.php)
+'   amounts.csv          account,member id,amount (written by upuseramount.php)
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -72,6 +74,13 @@ Module OnlineService
             Case "upuser.php"
                 If CheckAccount(prm("a"), prm("b")) Then
                     body = Encoding.UTF8.GetBytes(RecordUser(prm("a"), prm("s"), prm("e"), prm("w"), prm("n")))
+                Else
+                    body = Encoding.UTF8.GetBytes(vbLf & "NG")
+                End If
+            Case "upuseramount.php"
+                If CheckAccount(prm("a"), prm("b")) Then
+                    File.AppendAllText(Path.Combine(strDir, "amounts.csv"), prm("a") & "," & prm("s") & "," & prm("m") & vbLf)
+                    body = Encoding.UTF8.GetBytes(vbLf & "OK")
                 Else
                     body = Encoding.UTF8.GetBytes(vbLf & "NG")
                 End If

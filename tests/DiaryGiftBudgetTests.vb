@@ -93,7 +93,7 @@ Public Class DiaryGiftBudgetTests
                 Assert.Equal({"||", "||"}, cleared)
                 Assert.Equal({Y("01/20") & "|頂き物|佐藤|ビール|" & C(3000), Y("03/05") & "|贈り物|田中|ハム|" & C(5000)}, Listed(page))
                 Assert.Equal({C(5000), C(3000)}, {page.txtSendSum.Text, page.txtReciveSum.Text})
-                Assert.Equal(2, Db(CommonString.strCon, "SELECT * FROM GIFT").Rows.Count)
+                Assert.Equal(2, Db("SELECT * FROM GIFT").Rows.Count)
             End Sub)
     End Sub
 
@@ -113,7 +113,7 @@ Public Class DiaryGiftBudgetTests
                 page.btnSave.PerformClick()
                 Assert.Equal({"製品登録", "", "入力不足|相手を入力してください", "入力不足|金額を入力してください", "入力不足|商品名を入力してください"}, Seen)
                 Assert.Empty(Listed(page))
-                Assert.Equal(0, Db(CommonString.strCon, "SELECT * FROM GIFT").Rows.Count)
+                Assert.Equal(0, Db("SELECT * FROM GIFT").Rows.Count)
             End Sub)
     End Sub
 
@@ -186,7 +186,7 @@ Public Class DiaryGiftBudgetTests
                 Pump()
                 Assert.Equal({"製品登録", "", "行の削除|本当に削除しますか？", "行の削除|本当に削除しますか？"}, Seen)
                 Assert.Equal({"田中"}, Listed(page).Select(Function(r) r.Split("|"c)(2)))
-                Assert.Equal({"田中"}, Db(CommonString.strCon, "SELECT name FROM GIFT").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+                Assert.Equal({"田中"}, Db("SELECT name FROM GIFT").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
             End Sub)
     End Sub
 
@@ -225,7 +225,7 @@ Public Class DiaryGiftBudgetTests
                 Assert.Equal(Month("3月", 300000, 0, 250000, 0, 50000, 0), Budget(page, "3月"))
                 Assert.Equal(Month("4月", 0, 0, 0, 0, 0, 0), Budget(page, "4月"))
                 Assert.Equal(Month("合計", 300000, 0, 250000, 0, 50000, 0), Budget(page, "合計"))
-                Assert.Equal({"3|" & Today.Year & "|3|300000|250000|50000"}, Db(CommonString.strCon, "SELECT c2,c3,c4,c5,c7,c9 FROM M5").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+                Assert.Equal({"3|" & Today.Year & "|3|300000|250000|50000"}, Db("SELECT c2,c3,c4,c5,c7,c9 FROM M5").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
             End Sub)
     End Sub
 
@@ -245,7 +245,7 @@ Public Class DiaryGiftBudgetTests
                 Pump()
                 Assert.Equal("|すでに登録されています。入力確認してくだい", Seen.Last())
                 Assert.Equal(Month("3月", 300000, 0, 250000, 0, 50000, 0), Budget(page, "3月"))
-                Assert.Equal(1, Db(CommonString.strCon, "SELECT * FROM M5").Rows.Count)
+                Assert.Equal(1, Db("SELECT * FROM M5").Rows.Count)
             End Sub)
     End Sub
 
@@ -265,7 +265,7 @@ Public Class DiaryGiftBudgetTests
                 page.Button3.PerformClick()
                 Assert.Equal(String.Join("|", Today.Year & "年", "3月", C(300000), C(250000), C(50000), True), loaded)
                 Assert.Equal(Month("3月", 400000, 0, 250000, 0, 150000, 0), Budget(page, "3月"))
-                Assert.Equal(1, Db(CommonString.strCon, "SELECT * FROM M5").Rows.Count)
+                Assert.Equal(1, Db("SELECT * FROM M5").Rows.Count)
             End Sub)
     End Sub
 
@@ -282,7 +282,7 @@ Public Class DiaryGiftBudgetTests
                        End Sub)
                 page.Button3.PerformClick()
                 Assert.Equal(Month("5月", 100000, 0, 90000, 0, 10000, 0), Budget(page, "5月"))
-                Assert.Equal(1, Db(CommonString.strCon, "SELECT * FROM M5").Rows.Count)
+                Assert.Equal(1, Db("SELECT * FROM M5").Rows.Count)
             End Sub)
     End Sub
 
@@ -297,7 +297,7 @@ Public Class DiaryGiftBudgetTests
                                             {"M2", 120000, y & "/01/10"}, {"M2", 80000, y & "/03/02"}, {"M2", 30000, y & "/03/30"},
                                             {"M2", 99999, (y - 1) & "/03/15"}, {"M21", 99999, (y + 1) & "/01/15"}}
                 For i As Integer = 0 To actuals.GetUpperBound(0)
-                    Db(CommonString.strCon, "INSERT INTO " & CStr(actuals(i, 0)) & "(c6, c7) VALUES(?, ?)", actuals(i, 1), actuals(i, 2))
+                    Db("INSERT INTO " & CStr(actuals(i, 0)) & "(c6, c7) VALUES(?, ?)", actuals(i, 1), actuals(i, 2))
                 Next
                 page.btnQueryPlan.PerformClick()
                 Assert.Equal(Month("1月", 300000, 300000, 200000, 120000, 100000, 180000), Budget(page, "1月"))
@@ -359,7 +359,7 @@ Public Class DiaryGiftBudgetTests
 
     ''' <summary>The diary entries as "date|title|text|image" (mds.mdb).</summary>
     Private Shared Function Diary() As IEnumerable(Of String)
-        Return Db(CommonString.strConMds, "SELECT C_date, C_title, C_text, C_img FROM M_DAIRY").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+        Return DbOn(CommonString.strConMds, "SELECT C_date, C_title, C_text, C_img FROM M_DAIRY").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
     End Function
 
     ''' <summary>Adds gifts {kind, date, party, goods, amount} through one 登録 dialog, as the user does, then closes it.</summary>
@@ -385,13 +385,6 @@ Public Class DiaryGiftBudgetTests
     Private Shared Function Listed(ByVal page As frmGift) As IEnumerable(Of String)
         Return page.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {2, 1, 3, 4, 5}.Select(Function(i) CStr(r.Cells(i).FormattedValue)))).ToList()
     End Function
-
-    ''' <summary>Selects a row by its header, as a click does, and presses Del on the grid.</summary>
-    Private Shared Sub PressDel(ByVal grid As DataGridView, ByVal row As Integer)
-        grid.Focus()
-        grid.CurrentCell = grid.Rows(row).Cells(1)
-        grid.PreProcessMessage(Message.Create(grid.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
-    End Sub
 
     ''' <summary>Types the two amounts into frmPlanInput, moving the focus through the boxes as the user does.</summary>
     Private Shared Sub TypeAmounts(ByVal d As frmPlanInput, ByVal income As String, ByVal expense As String)
@@ -435,23 +428,4 @@ Public Class DiaryGiftBudgetTests
         Return Today.Year & "/" & monthDay
     End Function
 
-    ''' <summary>Runs SQL over the program's own OleDb stand-in with positional parameters.</summary>
-    Private Shared Function Db(ByVal connection As String, ByVal sql As String, ByVal ParamArray values As Object()) As DataTable
-        Dim jet As Assembly = GetType(ComDataProc).Assembly
-        Dim cn As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbConnection"), connection)
-        Dim da As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbDataAdapter"), sql, cn)
-        For Each v As Object In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        Dim ds As New DataSet
-        cn.Open()
-        If sql.StartsWith("SELECT") Then
-            da.Fill(ds)
-        Else
-            da.SelectCommand.ExecuteNonQuery()
-            ds.Tables.Add()
-        End If
-        cn.Close()
-        Return ds.Tables(0)
-    End Function
 End Class

@@ -18,10 +18,10 @@ Public Class IncomeTests
                              page.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells(1).Value, r.Cells(2).Value, r.Cells(6).Value, r.Cells(10).Value, r.Cells(11).Value)))
                 Assert.Equal(Format(310000, "c"), page.txtDtlSum.Text)
 
-                ClickTab(page, 1)
+                ClickTab(page.TabControl1, 1)
                 Assert.Equal({"給与=300000", "雑収入=10000", "合計=310000"}, MonthColumn(page.DataGridView2))
 
-                ClickTab(page, 2)
+                ClickTab(page.TabControl1, 2)
                 Assert.Equal({"支給項目合計=300000", "控除項目合計=25000", "手取額合計=275000"}, MonthColumn(page.DataGridView5))
                 Assert.Equal({"基本給=280000", "残業手当=20000"}, MonthColumn(page.DataGridView3))
                 Assert.Equal({"所得税=10000", "健康保険=15000"}, MonthColumn(page.DataGridView4))
@@ -81,7 +81,7 @@ Public Class IncomeTests
                 page.btnEdit.PerformClick()
 
                 Assert.Equal("基本給=280000,残業手当=20000,所得税=10000,健康保険=15000", loaded)
-                ClickTab(page, 2)
+                ClickTab(page.TabControl1, 2)
                 Assert.Equal({"所得税=12000", "健康保険=15000"}, MonthColumn(page.DataGridView4))
                 Assert.Equal({"支給項目合計=300000", "控除項目合計=27000", "手取額合計=273000"}, MonthColumn(page.DataGridView5))
             End Sub)
@@ -145,12 +145,12 @@ Public Class IncomeTests
                 Register(page, "雑収入", "フリマ", 5000, 1, "乙工業", "定期預金")
 
                 AnswerMessage(DialogResult.No)
-                PressDel(page, 1)
+                PressDel(page.DataGridView1, 1)
                 Assert.Equal({"給与振込", "フリマ"}, Items(page))
                 Assert.Equal(2, Db("SELECT * FROM M21").Rows.Count)
 
                 AnswerMessage(DialogResult.Yes)
-                PressDel(page, 1)
+                PressDel(page.DataGridView1, 1)
                 Assert.Equal({"給与振込"}, Items(page))
                 Assert.Equal({"給与振込"}, Db("SELECT c3 FROM M21").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
                 Assert.Equal({"行の削除|本当に削除しますか？", "行の削除|本当に削除しますか？"}, Seen.Skip(3))
@@ -193,7 +193,7 @@ Public Class IncomeTests
                 Register(page, "給与", "給与振込", 300000, 1, "甲商事", "普通預金")
                 Register(page, "雑収入", "フリマ", 5000, 1, "乙工業", "定期預金")
                 Register(page, "雑収入", "古本", 2000, 1, "甲商事", "定期預金")
-                ClickTab(page, 1)
+                ClickTab(page.TabControl1, 1)
 
                 Answer(Sub(f) Pick(CType(f, frmMasterCatg), "雑収入"))
                 page.btnC2sub.PerformClick()
@@ -223,7 +223,7 @@ Public Class IncomeTests
                 Dim page As frmMainIncome = Open()
                 Register(page, "給与", "給与振込", 300000, 1, "甲商事", "普通預金", {280000, 20000}, {10000, 15000})
                 page.txtYear.Value = Today.Year - 1
-                ClickTab(page, 2)
+                ClickTab(page.TabControl1, 2)
                 Assert.Equal({"基本給=280000", "残業手当=20000"}, MonthColumn(page.DataGridView3))
 
                 page.chkFistHalf2.Checked = True
@@ -251,7 +251,7 @@ Public Class IncomeTests
                 Dim amounts() As Integer = Enumerable.Range(1, 17).Select(Function(i) i * 1000).ToArray()
                 Register(page, "給与", "給与振込", 153000, 1, "甲商事", "普通預金", amounts, amounts)
                 page.txtYear.Value = Today.Year - 1
-                ClickTab(page, 2)
+                ClickTab(page.TabControl1, 2)
                 Dim preview As New Printed(page.PrintDocument1, page.PrintControl1)
                 AnswerPreview()
                 main.PToolStripMenuItem.PerformClick()
@@ -273,7 +273,7 @@ Public Class IncomeTests
                 Dim page As frmMainIncome = Open()
                 Register(page, "給与", "給与振込", 300000, 1, "甲商事", "普通預金")
                 Register(page, "雑収入", "フリマ", 5000, 2, "乙工業", "定期預金")
-                ClickTab(page, 1)
+                ClickTab(page.TabControl1, 1)
                 Dim shown As String = Nothing
                 Answer(Sub(f)
                            Dim g As frmGraphicAnly = CType(f, frmGraphicAnly)
@@ -294,7 +294,7 @@ Public Class IncomeTests
                 Register(page, "給与", "給与振込", 300000, 1, "甲商事", "普通預金", {280000, 20000}, {10000, 15000})
                 page.chkFistHalf.Checked = True
                 page.chkLaterHalf.Checked = True
-                ClickTab(page, 2)
+                ClickTab(page.TabControl1, 2)
                 Dim shown As String = Nothing
                 Answer(Sub(f)
                            Dim g As frmGraphicAnly = CType(f, frmGraphicAnly)
@@ -310,26 +310,6 @@ Public Class IncomeTests
     End Sub
 
     ' --- helpers ---
-
-    ''' <summary>Runs SQL over the program's own OleDb stand-in on m.mdb, with positional parameters.</summary>
-    Private Shared Function Db(ByVal sql As String, ParamArray values() As Object) As DataTable
-        Dim jet As Assembly = GetType(ComDataProc).Assembly
-        Dim cn As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbConnection"), CommonString.strCon)
-        Dim da As Object = Activator.CreateInstance(jet.GetType("System.Data.OleDb.OleDbDataAdapter"), sql, cn)
-        For Each v As Object In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        Dim ds As New DataSet
-        cn.Open()
-        If sql.StartsWith("SELECT") Then
-            da.Fill(ds)
-        Else
-            da.SelectCommand.ExecuteNonQuery()
-            ds.Tables.Add()
-        End If
-        cn.Close()
-        Return ds.Tables(0)
-    End Function
 
     ''' <summary>The id of a category/account (M3) or a family member/vendor (M4) by its name.</summary>
     Private Shared Function IdOf(ByVal name As String) As Integer
@@ -389,19 +369,6 @@ Public Class IncomeTests
     Private Shared Sub Pick(ByVal dialog As frmMasterCatg, ByVal name As String)
         dialog.DataGridView1.CurrentCell = dialog.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = name).Cells(1)
         dialog.btnSelect.PerformClick()
-    End Sub
-
-    ''' <summary>Clicks a tab of the page, as the user does (the page acts on the tab's Click).</summary>
-    Private Shared Sub ClickTab(ByVal page As frmMainIncome, ByVal index As Integer)
-        page.TabControl1.SelectedIndex = index
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(page.TabControl1, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Del on a row of the detail grid, as the key reaches the page (its ProcessCmdKey).</summary>
-    Private Shared Sub PressDel(ByVal page As frmMainIncome, ByVal row As Integer)
-        page.DataGridView1.Focus()
-        page.DataGridView1.CurrentCell = page.DataGridView1.Rows(row).Cells(1)
-        page.DataGridView1.PreProcessMessage(Message.Create(page.DataGridView1.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
     End Sub
 
     ''' <summary>The 内訳内容 of the detail grid's rows.</summary>

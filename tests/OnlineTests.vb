@@ -77,45 +77,16 @@ Public Class OnlineTests
         Return Fresh.Login()
     End Function
 
-    ''' <summary>The program's own OleDb class of that name (the Jet stand-in), made with these arguments.</summary>
-    Private Shared Function Jet(ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return Activator.CreateInstance(GetType(ComDataProc).Assembly.GetType("System.Data.OleDb." & name), args)
-    End Function
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim cn As Object = Jet("OleDbConnection", CommonString.strCon)
-        cn.Open()
-        Dim cmd As Object = Jet("OleDbCommand", sql, cn)
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("?", v)
-        Next
-        cmd.ExecuteNonQuery()
-        cn.Close()
-    End Sub
-
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Dim cn As Object = Jet("OleDbConnection", CommonString.strCon)
-        cn.Open()
-        Dim da As Object = Jet("OleDbDataAdapter", sql, cn)
-        For Each v As Object In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        Dim ds As New DataSet
-        da.Fill(ds)
-        cn.Close()
-        Return ds.Tables(0)
-    End Function
-
     ''' <summary>A category, unit or account (M3, c20 = kind); returns its id.</summary>
     Private Shared Function AddCode(ByVal name As String, ByVal kind As String) As Integer
-        Exec("INSERT INTO M3(c2,c3,c4,c5,c7,c20) VALUES(?,1,'2024/01/01',1,0,?)", name, kind)
-        Return CInt(Query("SELECT MAX(c1) FROM M3").Rows(0)(0))
+        Db("INSERT INTO M3(c2,c3,c4,c5,c7,c20) VALUES(?,1,'2024/01/01',1,0,?)", name, kind)
+        Return CInt(Db("SELECT MAX(c1) FROM M3").Rows(0)(0))
     End Function
 
     ''' <summary>A family member ('F') or vendor ('V') in M4; returns its id.</summary>
     Private Shared Function AddPerson(ByVal kind As String, ByVal name As String, Optional ByVal mail As String = Nothing) As Integer
-        Exec("INSERT INTO M4(kubun,name,email,disporder) VALUES(?,?,?,1)", kind, name, If(mail, CObj(DBNull.Value)))
-        Return CInt(Query("SELECT MAX(id) FROM M4").Rows(0)(0))
+        Db("INSERT INTO M4(kubun,name,email,disporder) VALUES(?,?,?,1)", kind, name, If(mail, CObj(DBNull.Value)))
+        Return CInt(Db("SELECT MAX(id) FROM M4").Rows(0)(0))
     End Function
 
     ''' <summary>Makes the row holding the text current (at the given column), as a click on it does.</summary>
@@ -197,7 +168,7 @@ Public Class OnlineTests
 
     ''' <summary>T_ITEM's row of a kind (B category, I unit, V vendor, A account): COLMN1..6.</summary>
     Private Shared Function Slots(ByVal kind As String) As String
-        Return String.Join(",", Query("SELECT COLMN1,COLMN2,COLMN3,COLMN4,COLMN5,COLMN6 FROM T_ITEM WHERE KUBUN = ?", kind).Rows(0).ItemArray)
+        Return String.Join(",", Db("SELECT COLMN1,COLMN2,COLMN3,COLMN4,COLMN5,COLMN6 FROM T_ITEM WHERE KUBUN = ?", kind).Rows(0).ItemArray)
     End Function
 
     Private Shared Function ImportPage() As frmFramPayImport
@@ -249,7 +220,7 @@ Public Class OnlineTests
                     Pump()
                     Assert.Equal({"製品登録", "オンラインログイン", "項目マスター", "登録完了|登録完了しました。"}, Seen)
                     Assert.Empty(page.DataGridView1.Rows)
-                    Dim stored = Query("SELECT c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,online FROM M2 ORDER BY c3").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray))
+                    Dim stored = Db("SELECT c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,online FROM M2 ORDER BY c3").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray))
                     Assert.Equal({String.Join(",", daily, "パン", 250, 1, 250, "2024/06/01", hanako, drug, pack, "まとめ買い", card, "○"),
                                   String.Join(",", daily, "牛乳", 198, 2, 396, "2024/06/01", hanako, drug, pack, "まとめ買い", card, "○")}, stored)
                     Assert.Empty(svc.Entries)
@@ -311,7 +282,7 @@ Public Class OnlineTests
                     Dim page As frmFramPayImport = ImportPage()
                     page.allcheck.PerformClick()
                     page.Button2.PerformClick()
-                    Assert.Empty(Query("SELECT * FROM M2").Rows)
+                    Assert.Empty(Db("SELECT * FROM M2").Rows)
 
                     ClickCell(page.DataGridView1, 0, 0)
                     page.Button2.PerformClick()
@@ -319,7 +290,7 @@ Public Class OnlineTests
                     page.Button2.PerformClick()
                     Pump()
                     Assert.Equal({"|未設定項目があります。ご確認ください。", "登録完了|登録完了しました。", "|登録する行を選択してください。"}, Seen.Skip(2))
-                    Assert.Equal({"牛乳"}, Query("SELECT c3 FROM M2").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+                    Assert.Equal({"牛乳"}, Db("SELECT c3 FROM M2").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
                     Assert.Contains("|内訳内容=パン|", Shown(page.DataGridView1).Single())
                     ' The entry with id 1 stays on the service: only the registered one is removed.
                     Assert.Equal({Entry(1, 0, 0, "パン", piece, 1, 250, 0, cash, "", "2024/05/04")}, svc.Entries)
@@ -345,7 +316,7 @@ Public Class OnlineTests
                     page.Button2.PerformClick()
                     Pump()
                     Assert.Equal("登録エラー|webデータ同期できません", Seen.Last())
-                    Assert.Empty(Query("SELECT * FROM M2").Rows)
+                    Assert.Empty(Db("SELECT * FROM M2").Rows)
                     Assert.Single(page.DataGridView1.Rows)
                 End Using
             End Sub)
@@ -381,7 +352,7 @@ Public Class OnlineTests
                 Pump()
                 Assert.Equal({"製品登録", "NetSupperIto", "項目マスター", "登録完了|登録完了しました。"}, Seen)
                 Assert.Equal(String.Join(",", food, "牛乳", 396, "2024/05/03", piece, cash, "○"),
-                             String.Join(",", Query("SELECT c2,c3,c6,c7,c10,c12,online FROM M2").Rows(0).ItemArray))
+                             String.Join(",", Db("SELECT c2,c3,c6,c7,c10,c12,online FROM M2").Rows(0).ItemArray))
             End Sub)
     End Sub
 
@@ -457,7 +428,7 @@ Public Class OnlineTests
                                            m.DataGridView1.CurrentCell = m.DataGridView1.Rows(0).Cells(2)
                                            AnswerCategory("食費")
                                            m.btnEdit.PerformClick()
-                                           Exec("UPDATE T_ITEM SET COLMN6 = '◎' WHERE KUBUN = 'B'")
+                                           Db("UPDATE T_ITEM SET COLMN6 = '◎' WHERE KUBUN = 'B'")
                                            AnswerLogin("wrong")
                                            m.btnOnlineUP.PerformClick()
                                            mark = Slots("B")
@@ -474,7 +445,7 @@ Public Class OnlineTests
         Run(Sub()
                 Dim main As MainWindow = Start()
                 AddCode("食費", "1")
-                Exec("UPDATE T_ITEM SET COLMN6 = '◎' WHERE KUBUN = 'B'")
+                Db("UPDATE T_ITEM SET COLMN6 = '◎' WHERE KUBUN = 'B'")
                 OnlineMaster(main, Sub(m)
                                        m.DataGridView1.CurrentCell = m.DataGridView1.Rows(0).Cells(12)
                                        m.btnEdit.PerformClick()
@@ -502,7 +473,7 @@ Public Class OnlineTests
                                      Pick(u.DataGridView1, "太郎")
                                      Answer(Sub(f) CType(f, SubInput).Button1.PerformClick())
                                      u.btnEdit.PerformClick()
-                                     afterClose = Query("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0)
+                                     afterClose = Db("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0)
                                      Pick(u.DataGridView1, "太郎")
                                      AnswerPassword("pw1234")
                                      u.btnEdit.PerformClick()
@@ -515,7 +486,7 @@ Public Class OnlineTests
                 Assert.Equal(DBNull.Value, afterClose)
                 Assert.Equal("pw1234", shown)
                 Assert.Equal(New Object() {"pw1234", DBNull.Value},
-                             Query("SELECT pass FROM M4 ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
+                             Db("SELECT pass FROM M4 ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
             End Sub)
     End Sub
 
@@ -547,7 +518,7 @@ Public Class OnlineTests
                     Assert.Equal({"製品登録", "オンラインユーザーの設定", "パスワード設定", "オンラインログイン", "|オンラインマスターの同期が完了しました。",
                                   "パスワード設定", "|失敗：すでに同じユーザーIDが存在します。違うユーザーIDを指定してください。"}, Seen)
                     Assert.Equal("◎,X", marks)
-                    Assert.Equal({"◎", "X"}, Query("SELECT upflg FROM M4 ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+                    Assert.Equal({"◎", "X"}, Db("SELECT upflg FROM M4 ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
                     Assert.Equal({Email & ",99,hanako@x.jp,zzz,花子", Email & "," & taro & ",taro@x.jp,pw1234,太郎"}, svc.Lines("users.csv"))
                 End Using
             End Sub)
@@ -558,19 +529,19 @@ Public Class OnlineTests
         Run(Sub()
                 Dim main As MainWindow = Start()
                 Dim taro As Integer = AddPerson("F", "太郎", "taro@x.jp")
-                Exec("UPDATE M4 SET pass = 'pw1234' WHERE id = ?", taro)
+                Db("UPDATE M4 SET pass = 'pw1234' WHERE id = ?", taro)
                 Dim kept As Object = Nothing
                 OnlineUser(main, Sub(u)
                                      Pick(u.DataGridView1, "太郎")
                                      AnswerMessage(DialogResult.No)
                                      u.Button1.PerformClick()
-                                     kept = Query("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0)
+                                     kept = Db("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0)
                                      Pick(u.DataGridView1, "太郎")
                                      AnswerMessage(DialogResult.Yes)
                                      u.Button1.PerformClick()
                                  End Sub)
                 Assert.Equal("pw1234", kept)
-                Assert.Equal(" ", Query("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0))
+                Assert.Equal(" ", Db("SELECT pass FROM M4 WHERE id = ?", taro).Rows(0)(0))
             End Sub)
     End Sub
 
@@ -594,16 +565,16 @@ Public Class OnlineTests
                 Using svc As New Service
                     Dim main As MainWindow = Start()
                     Dim taro As Integer = AddPerson("F", "太郎", "taro@x.jp")
-                    Exec("UPDATE M4 SET pass = 'pw1234' WHERE id = ?", taro)
+                    Db("UPDATE M4 SET pass = 'pw1234' WHERE id = ?", taro)
                     AddPerson("F", "花子")
                     Dim today As String = Date.Today.ToString("yyyy/MM/dd")
                     ' An online (○) expense of the member this year: the use the charge is set against.
-                    Exec("INSERT INTO M2(c2,c3,c4,c5,c6,c7,c8,online) VALUES(0,'牛乳',600,2,1200,?,?,'○')", today, taro)
+                    Db("INSERT INTO M2(c2,c3,c4,c5,c6,c7,c8,online) VALUES(0,'牛乳',600,2,1200,?,?,'○')", today, taro)
                     main.ToolStripButton1.PerformClick()
                     Dim page As frmCharge = Application.OpenForms.OfType(Of frmCharge).Single()
                     Charge(page, "太郎")
                     Assert.Equal({"製品登録", "チャージ金額入力", "オンラインログイン"}, Seen)
-                    Assert.Equal(String.Join(",", taro, 5000, today, "○"), String.Join(",", Query("SELECT familyid,amount,amountdate,online FROM T_CHARGE").Rows(0).ItemArray))
+                    Assert.Equal(String.Join(",", taro, 5000, today, "○"), String.Join(",", Db("SELECT familyid,amount,amountdate,online FROM T_CHARGE").Rows(0).ItemArray))
                     Assert.Equal({Email & "," & taro & ",5000"}, svc.Lines("amounts.csv"))
                     Pick(page.DataGridView2, "太郎")
                     Dim row As DataGridViewRow = page.DataGridView2.CurrentRow
@@ -625,7 +596,7 @@ Public Class OnlineTests
                 Pump()
                 Assert.Equal({"製品登録", "チャージ金額入力", "オンラインログイン", "チャージ金額入力", "オンラインログイン",
                               "|オンラインアカウントにチャージするには、先にオンラインユーザー登録してください。"}, Seen)
-                Assert.Empty(Query("SELECT * FROM T_CHARGE").Rows)
+                Assert.Empty(Db("SELECT * FROM T_CHARGE").Rows)
             End Sub)
     End Sub
 End Class

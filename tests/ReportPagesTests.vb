@@ -16,23 +16,8 @@ Public Class ReportPagesTests
     Private Const Salary As Integer = 21, Bonus As Integer = 22
     Private Const Taro As Integer = 31, Hanako As Integer = 32, Jiro As Integer = 33
 
-    ''' <summary>Runs one statement through the program's own OleDb classes over strCon.</summary>
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        ' The program's OleDb stand-in shares its names with System.Data's, so it is reached
-        ' through the program's assembly.
-        Dim program As Assembly = GetType(ComDataProc).Assembly
-        Dim cn As Object = Activator.CreateInstance(program.GetType("System.Data.OleDb.OleDbConnection"), CommonString.strCon)
-        cn.Open()
-        Dim cmd As Object = Activator.CreateInstance(program.GetType("System.Data.OleDb.OleDbCommand"), sql, cn)
-        For Each value As Object In values
-            cmd.Parameters.AddWithValue("?", value)
-        Next
-        cmd.ExecuteNonQuery()
-        cn.Close()
-    End Sub
-
     Private Shared Sub Master(ByVal id As Integer, ByVal name As String, ByVal order As Integer, ByVal kubun As String)
-        Exec("INSERT INTO M3(c1,c2,c3,c4,c5,c7,c20) VALUES(?,?,?,?,?,?,?)", id, name, True, Y & "/01/01", order, False, kubun)
+        Db("INSERT INTO M3(c1,c2,c3,c4,c5,c7,c20) VALUES(?,?,?,?,?,?,?)", id, name, True, Y & "/01/01", order, False, kubun)
     End Sub
 
     Private Shared Sub Masters()
@@ -43,16 +28,16 @@ Public Class ReportPagesTests
         Master(Salary, "給与", 1, "20")
         Master(Bonus, "賞与", 2, "20")
         For Each member As Object() In {New Object() {Taro, "太郎"}, New Object() {Hanako, "花子"}, New Object() {Jiro, "次郎"}}
-            Exec("INSERT INTO M4(id,kubun,name,disporder) VALUES(?,'F',?,?)", member(0), member(1), member(0))
+            Db("INSERT INTO M4(id,kubun,name,disporder) VALUES(?,'F',?,?)", member(0), member(1), member(0))
         Next
     End Sub
 
     Private Shared Sub Pay(ByVal category As Integer, ByVal amount As Integer, ByVal day As String, ByVal account As Integer, Optional ByVal user As Integer = 0, Optional ByVal online As String = "")
-        Exec("INSERT INTO M2(c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,online) VALUES(?,?,?,1,?,?,?,0,0,'',?,?)", category, "品" & amount, amount, amount, day, user, account, online)
+        Db("INSERT INTO M2(c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,online) VALUES(?,?,?,1,?,?,?,0,0,'',?,?)", category, "品" & amount, amount, amount, day, user, account, online)
     End Sub
 
     Private Shared Sub Income(ByVal category As Integer, ByVal amount As Integer, ByVal day As String, ByVal account As Integer)
-        Exec("INSERT INTO M21(c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,c13) VALUES(?,?,?,1,?,?,0,0,0,'',?,0)", category, "入" & amount, amount, amount, day, account)
+        Db("INSERT INTO M21(c2,c3,c4,c5,c6,c7,c8,c9,c10,c11,c12,c13) VALUES(?,?,?,1,?,?,0,0,0,'',?,0)", category, "入" & amount, amount, amount, day, account)
     End Sub
 
     ''' <summary>
@@ -390,7 +375,7 @@ Public Class ReportPagesTests
     Private Shared Sub Charges()
         Masters()
         For Each charge As Object() In {New Object() {Taro, 10000, Y & "/03/05"}, New Object() {Taro, 5000, Y & "/08/01"}, New Object() {Hanako, 2000, Y & "/03/20"}}
-            Exec("INSERT INTO T_CHARGE(familyid,amount,amountdate,online) VALUES(?,?,?,'')", charge(0), charge(1), charge(2))
+            Db("INSERT INTO T_CHARGE(familyid,amount,amountdate,online) VALUES(?,?,?,'')", charge(0), charge(1), charge(2))
         Next
         Pay(Food, 3000, Y & "/03/10", Wallet, Taro, "○")
         Pay(Food, 500, Y & "/03/12", Wallet, Hanako, "○")

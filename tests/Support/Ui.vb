@@ -9,6 +9,7 @@ Imports System.Threading
 Public Module Ui
     Private ReadOnly work As New BlockingCollection(Of Action)
     Private uiThread As Thread
+    Private stuck As Boolean
     Private ReadOnly answers As New Queue(Of Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
     Private WithEvents timer As Windows.Forms.Timer
@@ -18,6 +19,9 @@ Public Module Ui
 
     ''' <summary>Runs the body on the UI thread and waits for it; its failure fails the test.</summary>
     Public Sub Run(ByVal body As Action)
+        If stuck Then
+            Throw New TimeoutException("the UI thread is still held by an earlier test")
+        End If
         If uiThread Is Nothing Then
             uiThread = New Thread(AddressOf Loop_) With {.IsBackground = True}
             uiThread.SetApartmentState(ApartmentState.STA)
@@ -40,7 +44,8 @@ Public Module Ui
                              finished.Set()
                          End Try
                      End Sub)
-            If Not finished.Wait(TimeSpan.FromMinutes(3)) Then
+            If Not finished.Wait(TimeSpan.FromMinutes(1)) Then
+                stuck = True
                 Throw New TimeoutException("UI thread did not finish")
             End If
         End Using
@@ -86,6 +91,19 @@ Public Module Ui
                    Pump(500)
                    f.Close()
                End Sub)
+    End Sub
+
+    ''' <summary>Presses Del on a grid row, through the key handling the program's page sees.</summary>
+    Public Sub PressDel(ByVal grid As DataGridView, ByVal row As Integer)
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(row).Cells(1)
+        grid.PreProcessMessage(Message.Create(grid.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+    End Sub
+
+    ''' <summary>Shows a tab as a click on it does (the pages act on the tab control's Click).</summary>
+    Public Sub ClickTab(ByVal tabs As TabControl, ByVal index As Integer)
+        tabs.SelectedIndex = index
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tabs, {EventArgs.Empty})
     End Sub
 
     ''' <summary>Lets the forms handle their pending messages.</summary>

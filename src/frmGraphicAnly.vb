@@ -727,24 +727,9 @@ Public Class frmGraphicAnly
         Dim s As Size = Me.Size
         memoryImage = New Bitmap(s.Width, s.Height, myGraphics)
         Dim memoryGraphics As Graphics = Graphics.FromImage(memoryImage)
-        ' Each GetHdc is paired with a ReleaseHdc below. A Graphics object cannot be used for
-        ' drawing while its handle is out.
-        Dim dc1 As IntPtr = myGraphics.GetHdc
-        Dim dc2 As IntPtr = memoryGraphics.GetHdc
-        BitBlt(dc2, 10, 10, Me.ClientRectangle.Width, Me.ClientRectangle.Height, dc1, 0, 0, 13369376)
-        myGraphics.ReleaseHdc(dc1)
-        memoryGraphics.ReleaseHdc(dc2)
+        ' The framework's screen copy (gdi32's BitBlt is Windows' own and absent under Mono).
+        memoryGraphics.CopyFromScreen(Me.PointToScreen(Point.Empty), New Point(10, 10), Me.ClientRectangle.Size)
     End Sub
-
-    Private Declare Function BitBlt Lib "gdi32.dll" (ByVal hdcDest As IntPtr, _
-        ByVal nXDest As Integer, _
-        ByVal nYDest As Integer, _
-        ByVal nWidth As Integer, _
-        ByVal nHeight As Integer, _
-        ByVal hdcSrc As IntPtr, _
-        ByVal nXSrc As Integer, _
-        ByVal nYSrc As Integer, _
-        ByVal dwRop As Integer) As Long
 
     ''' <summary>
     ''' Draws the captured bitmap at the page's top-left as a single page, because HasMorePages

@@ -278,11 +278,15 @@ Public Class IncomeTests
                 Answer(Sub(f)
                            Dim g As frmGraphicAnly = CType(f, frmGraphicAnly)
                            shown = g.p_label & "|" & CallByName(g, MonthProperty(), CallType.Get)
+                           Dim pages As Integer = 0
+                           AddHandler g.PrintDocument1.PrintPage, Sub(s, e) pages += 1
+                           g.Button3.PerformClick()
+                           shown &= "|" & pages
                            g.Close()
                        End Sub)
                 page.Button2.PerformClick()
 
-                Assert.Equal("収入項目月次一覧|310000", shown)
+                Assert.Equal("収入項目月次一覧|310000|1", shown)
                 Assert.Equal({"製品登録", "追加登録画面", "追加登録画面", "グラフ表示"}, Seen)
             End Sub)
     End Sub

@@ -1206,11 +1206,42 @@ Public Class frmFramPay
         End If
     End Sub
 
-    Public Sub PrintReport(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-
+    ''' <summary>
+    ''' 表の見出し（0 行目）と、iReport 行目から 1 ページ分（CONSTPAGE 行）の明細を印刷する。
+    ''' 明細は 1 行目から。先頭以外の数値は通貨形式。
+    ''' </summary>
+    Private Sub PrintGridRows(ByVal dgv As DataGridView)
         Dim strbuf As String
         Dim Index As Integer
-        Dim c, r1, r11, c11 As Integer
+        Dim iCol As Integer = 0
+        Dim c As Integer = 0
+
+        If iReport > dgv.Rows.Count - 1 Then Exit Sub
+        For Index = 0 To dgv.ColumnCount - 1
+            If dgv.Columns(Index).Visible Then
+                PrintControl1.SetTableCellText("Table1", 0, iCol, dgv.Columns(Index).HeaderText)
+                iCol += 1
+            End If
+        Next
+
+        While iReport <= dgv.Rows.Count - 1 And c < CONSTPAGE
+            iCol = 0
+            For Index = 0 To dgv.ColumnCount - 1
+                If dgv.Columns(Index).Visible Then
+                    strbuf = dgv.Rows(iReport).Cells(Index).Value.ToString
+                    If Index > 0 And IsNumeric(strbuf) Then
+                        strbuf = Format(CLng(strbuf), "C")
+                    End If
+                    PrintControl1.SetTableCellText("Table1", c + 1, iCol, strbuf)
+                    iCol += 1
+                End If
+            Next
+            iReport += 1
+            c += 1
+        End While
+    End Sub
+
+    Public Sub PrintReport(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         Dim g As Graphics
 
@@ -1237,46 +1268,8 @@ Public Class frmFramPay
                     PrintControl1.SetText("Account", "支払口座：" & cmbC12.Text)
                     PrintControl1.SetText("Vender", "購入先：" & txtC9.Text)
 
-                    While iReport <= DataGridView1.Rows.Count - 1
-                        strbuf = ""
-
-                        If r1 = 0 Then
-                            Index = 0
-                            While Index <= DataGridView1.ColumnCount - 1
-                                If DataGridView1.Columns(Index).Visible Then
-                                    strbuf = DataGridView1.Columns(Index).HeaderText
-                                    PrintControl1.SetTableCellText("Table1", 0, c11, strbuf)
-                                    c11 += 1
-                                End If
-                                Index += 1
-                            End While
-                            r1 = -1
-                        End If
-
-                        strbuf = ""
-
-                        c11 = 0
-                        Index = 0
-                        While Index <= DataGridView1.ColumnCount - 1
-                            If DataGridView1.Columns(Index).Visible Then
-                                strbuf = DataGridView1.Rows(iReport).Cells(Index).Value.ToString
-                                If Index > 0 And IsNumeric(strbuf) Then
-                                    strbuf = Format(CLng(strbuf), "C")
-                                End If
-                                PrintControl1.SetTableCellText("Table1", c + 1, c11, strbuf)
-
-                                c11 += 1
-                            End If
-                            Index += 1
-                        End While
-                        iReport += 1
-                        c = c + 1
-                        If c = (CONSTPAGE) Then
-                            Exit While
-                        End If
-                    End While
+                    PrintGridRows(DataGridView1)
                     iPageNumber -= 1
-                    r1 = 0 'Clear
 
                 ElseIf strTb = "tbList" Then
 
@@ -1301,47 +1294,8 @@ Public Class frmFramPay
                     PrintControl1.SetText("Account", "支払口座：" & cmbC12sub.Text)
                     PrintControl1.SetText("Vender", "購入先：" & txtC9sub.Text)
 
-                    While iReport <= DataGridView2.Rows.Count - 1
-                        strbuf = ""
-
-                        r11 = 0
-                        If r1 = 0 Then
-                            Index = 0
-                            While Index <= DataGridView2.ColumnCount - 1
-                                If DataGridView2.Columns(Index).Visible Then
-                                    strbuf = DataGridView2.Columns(Index).HeaderText
-                                    PrintControl1.SetTableCellText("Table1", 0, r11, strbuf)
-                                    r11 += 1
-                                End If
-                                Index += 1
-                            End While
-                            r1 = -1
-                        End If
-
-                        strbuf = ""
-
-                        r11 = 0
-                        Index = 0
-                        While Index <= DataGridView2.ColumnCount - 1
-                            If DataGridView2.Columns(Index).Visible Then
-                                strbuf = DataGridView2.Rows(iReport).Cells(Index).Value.ToString
-                                If Index > 0 And IsNumeric(strbuf) Then
-                                    strbuf = Format(CLng(strbuf), "C")
-                                End If
-                                PrintControl1.SetTableCellText("Table1", c + 1, r11, strbuf)
-
-                                r11 += 1
-                            End If
-                            Index += 1
-                        End While
-                        iReport += 1
-                        c = c + 1
-                        If c = (CONSTPAGE) Then
-                            Exit While
-                        End If
-                    End While
+                    PrintGridRows(DataGridView2)
                     iPageNumber -= 1
-                    r1 = 0 'Clear
                 End If
 
                 If iPageNumber > 0 Then

@@ -297,13 +297,7 @@ Public Class frmMainInput
             bRet = cData.Insert(Mid(txtC7.Text, 1, 4), Mid(txtC7.Text, 6, 2), aryData)
         End If
 
-        If bRet = True Then
-            If txtC3.Text <> "" Then
-                cData.SetKeyWorld(txtC3.Text)
-            End If
-            Me.DialogResult = DialogResult.OK
-            Me.Close()
-        End If
+        If bRet = True Then Saved(cData)
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
@@ -327,13 +321,18 @@ Public Class frmMainInput
             bRet = cData.UpDate(Mid(txtC7.Text, 1, 4), Mid(txtC7.Text, 6, 2), aryData)
         End If
 
-        If bRet = True Then
-            If txtC3.Text <> "" Then
-                cData.SetKeyWorld(txtC3.Text)
-            End If
-            Me.DialogResult = DialogResult.OK
-            Me.Close()
+        If bRet = True Then Saved(cData)
+    End Sub
+
+    ''' <summary>
+    ''' 保存後: 内訳内容をキーワードに加え、OK で閉じる（埋め込みの呼び出し元もあるため Close する）
+    ''' </summary>
+    Private Sub Saved(ByVal cData As ComDataProc)
+        If txtC3.Text <> "" Then
+            cData.SetKeyWorld(txtC3.Text)
         End If
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

@@ -690,6 +690,7 @@ Public Class frmAccountForm
             PrintPreviewDialog1.Document = Me.PrintDocument1
             PrintPreviewDialog1.ShowDialog()
         Else
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
 

@@ -997,6 +997,7 @@ Public Class frmCharge
             PrintPreviewDialog1.ShowDialog()
 
         Else
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
     End Sub

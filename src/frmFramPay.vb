@@ -1202,6 +1202,7 @@ Public Class frmFramPay
             PrintPreviewDialog1.Document = PrintDocument1
             PrintPreviewDialog1.ShowDialog()
         Else
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
     End Sub

@@ -890,6 +890,7 @@ Public Class frmIncomeAndPay
             PrintPreviewDialog1.ShowDialog()
         Else
             ' 印刷を開始する
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
 

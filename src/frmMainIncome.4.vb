@@ -265,6 +265,7 @@ Partial Public Class frmMainIncome
             PrintPreviewDialog1.Document = PrintDocument1
             PrintPreviewDialog1.ShowDialog()
         Else
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
     End Sub

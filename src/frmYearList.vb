@@ -1395,6 +1395,7 @@ Public Class frmYearList
             Me.PrintPreviewDialog1.Document = Me.PrintDocument1
             Me.PrintPreviewDialog1.ShowDialog()
         Else    '印刷
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController ' a preview leaves its own on the document
             PrintDocument1.Print()
         End If
     End Sub

@@ -38,7 +38,11 @@ Namespace Global.Musashi.RprtNET
             dicCells(table)(row)(column) = value
         End Sub
 
+        ''' <summary>Lays the page out in points (an A4 sheet is 595 wide): Mono's printer places text
+        ''' in points whatever the page unit, so lines and text only meet, and text drawn into a cell
+        ''' only reaches the paper, when the page unit is the point.</summary>
         Public Sub PrintPage(ByVal g As Graphics)
+            g.PageUnit = GraphicsUnit.Point
             Dim y As Single = 40
             Using fntHead As New Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold), fnt As New Font(FontFamily.GenericSansSerif, 8)
                 g.DrawString(strLayout, fntHead, Brushes.Black, 40, y)
@@ -51,18 +55,25 @@ Namespace Global.Musashi.RprtNET
                 For Each table As KeyValuePair(Of String, SortedDictionary(Of Integer, SortedDictionary(Of Integer, String))) In dicCells
                     y += 10
                     Dim lastColumn As Integer = 0
+                    Dim widest As Single = 1
                     For Each r As SortedDictionary(Of Integer, String) In table.Value.Values
                         lastColumn = Math.Max(lastColumn, r.Keys.Max())
-                    Next
-                    Dim cellWidth As Single = 720.0F / (lastColumn + 1)
-                    For Each r As KeyValuePair(Of Integer, SortedDictionary(Of Integer, String)) In table.Value
-                        For Each c As KeyValuePair(Of Integer, String) In r.Value
-                            Dim rect As New RectangleF(40 + c.Key * cellWidth, y, cellWidth, rowHeight)
-                            g.DrawRectangle(Pens.Gray, rect.X, rect.Y, rect.Width, rect.Height)
-                            g.DrawString(c.Value, fnt, Brushes.Black, rect)
+                        For Each text As String In r.Values
+                            widest = Math.Max(widest, g.MeasureString(text, fnt).Width)
                         Next
-                        y += rowHeight
                     Next
+                    Dim cellWidth As Single = 515.0F / (lastColumn + 1)
+                    ' The cells' type shrinks, down to 5 points, until the widest text fits its cell.
+                    Using fntCell As New Font(fnt.FontFamily, Math.Max(5.0F, fnt.Size * Math.Min(1.0F, cellWidth / widest)))
+                        For Each r As KeyValuePair(Of Integer, SortedDictionary(Of Integer, String)) In table.Value
+                            For Each c As KeyValuePair(Of Integer, String) In r.Value
+                                Dim rect As New RectangleF(40 + c.Key * cellWidth, y, cellWidth, rowHeight)
+                                g.DrawRectangle(Pens.Gray, rect.X, rect.Y, rect.Width, rect.Height)
+                                g.DrawString(c.Value, fntCell, Brushes.Black, rect)
+                            Next
+                            y += rowHeight
+                        Next
+                    End Using
                 Next
             End Using
         End Sub

@@ -29,4 +29,37 @@ Public Class Printed
         Next
         Return text.ToString()
     End Function
+
+    ''' <summary>
+    ''' Runs print and returns the text, read with pdftotext, of what reached the default printer:
+    ''' the PDF that cups-pdf writes to ~/PDF. Fails unless exactly one job reaches it.
+    ''' </summary>
+    Public Shared Function OnPaper(ByVal print As Action) As String
+        Dim folder As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Drain()
+        Dim before As New HashSet(Of String)(If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {}))
+        print()
+        Drain()
+        Dim made As String() = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {}).Where(Function(f) Not before.Contains(f)).ToArray()
+        Assert.True(made.Length = 1, made.Length & " print jobs reached the printer")
+        Return Shell("pdftotext", "-layout """ & made(0) & """ -")
+    End Function
+
+    ''' <summary>Waits until the spooler holds no job, so each job's PDF is written.</summary>
+    Private Shared Sub Drain()
+        For i As Integer = 1 To 120
+            Threading.Thread.Sleep(250)
+            If Shell("lpstat", "-o").Trim() = "" Then Return
+        Next
+        Throw New TimeoutException("the print queue does not drain")
+    End Sub
+
+    Private Shared Function Shell(ByVal program As String, ByVal arguments As String) As String
+        Dim start As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
+        Using p As Process = Process.Start(start)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
 End Class

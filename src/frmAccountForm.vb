@@ -145,7 +145,7 @@ Public Class frmAccountForm
     ''' <summary>
     ''' Builds yearly totals per account for the accounts where M3.c20 = '40'. ttl1 sums M21 and
     ''' ttl2 sums M2, and both match the year against the first four characters of c7. A null ttl1
-    ''' is taken as 0. A null ttl2 makes the balance null, and the grid then shows the NullValue.
+    ''' or ttl2 is taken as 0.
     ''' </summary>
     Private Sub SelectAccount()
         Dim data As New DataSet
@@ -169,7 +169,7 @@ Public Class frmAccountForm
             cmd += " AND MID(M21.c7,1,4) = ?) as ttl1 "
             cmd += ",(select sum(m2.c6)  from M2 where M2.c12 =m3.c1 "
             cmd += " AND MID(M2.c7,1,4) = ?) as ttl2 "
-            cmd += ",iif(ISNULL(ttl1),0,ttl1)-ttl2  "
+            cmd += ",iif(ISNULL(ttl1),0,ttl1)-iif(ISNULL(ttl2),0,ttl2)  "
             cmd += " FROM M3 WHERE m3.c20 ='40'"
             ' C5 is in the GROUP BY so the ORDER BY on it is accepted, and it fixes the order of
             ' the account rows.
@@ -878,7 +878,7 @@ Public Class frmAccountForm
             Dim cmd As String = "SELECT M3.c1,M3.c2"
             cmd += ",(select sum(m21.c6) from M21 where M21.c12 =m3.c1) as ttl1 "
             cmd += ",(select sum(m2.c6)  from M2 where M2.c12 =m3.c1) as ttl2 "
-            cmd += ",iif(ISNULL(ttl1),0,ttl1)-ttl2"
+            cmd += ",iif(ISNULL(ttl1),0,ttl1)-iif(ISNULL(ttl2),0,ttl2)"
             cmd += " FROM M3 WHERE m3.c20 ='40'"
             cmd += " GROUP BY M3.C1,M3.C2,M3.C5 ORDER BY M3.C5 "
 

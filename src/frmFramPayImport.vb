@@ -785,7 +785,7 @@ Public Class frmFramPayImport
 
                 strRes = cls.Insert(info)
                 If strRes = "" Then
-                    DataGridView1.Rows.Remove(DataGridView1.Rows(idata))
+                    CType(DataGridView1.Rows(idata).DataBoundItem, DataRowView).Delete() ' through its data: Mono drops another row on Rows.Remove
 
                     bResult = True
                 Else

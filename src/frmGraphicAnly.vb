@@ -666,7 +666,7 @@ Public Class frmGraphicAnly
     ''' paints again, e.g. through Button2. Any index outside 0 to 5, such as -1, falls back to
     ''' 1000.
     ''' </summary>
-    Private Sub ComboBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged, ComboBox1.SelectedIndexChanged
         If ComboBox1.SelectedIndex = 0 Then
             iUnit = 1000
             strUnit = "千円"

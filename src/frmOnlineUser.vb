@@ -127,7 +127,7 @@ Public Class frmOnlineUser
         r = Me.DataGridView1.CurrentRow.Index
         Dim cdp As New ComDataProc
         Try
-            If dt.Rows(r).Item(2) Is DBNull.Value Then
+            If dt.Rows(r).Item(3) Is DBNull.Value Then
                 MessageBox.Show("オンラインユーザー作成するには、パスワードを設定ください")
                 Return
             End If

@@ -268,15 +268,17 @@ Public Class OnlineTests
     End Sub
 
     <Fact>
-    Public Sub RegisterRefusesCheckedRowsStillUnsetAndRemovesOnlyTheRegisteredEntry()
+    Public Sub RegisterRefusesCheckedRowsStillUnsetAndRemovesOnlyTheRegisteredEntries()
         Run(Sub()
                 Using svc As New Service
                     Dim main As MainWindow = Start()
                     Dim food As Integer = AddCode("食費", "1")
                     Dim piece As Integer = AddCode("個", "30")
                     Dim cash As Integer = AddCode("現金", "40")
-                    svc.Entries = {Entry(1, 0, 0, "パン", piece, 1, 250, 0, cash, "", "2024/05/04"),
-                                   Entry(5, 0, food, "牛乳", piece, 2, 198, 0, cash, "", "2024/05/03")}
+                    svc.Entries = {Entry(1, 0, food, "牛乳", piece, 2, 198, 0, cash, "", "2024/05/03"),
+                                   Entry(2, 0, food, "卵", piece, 1, 220, 0, cash, "", "2024/05/03"),
+                                   Entry(3, 0, 0, "パン", piece, 1, 250, 0, cash, "", "2024/05/04"),
+                                   Entry(5, 0, food, "石鹸", piece, 1, 120, 0, cash, "", "2024/05/03")}
                     AnswerLogin()
                     main.ToolStripMenuItemMail.PerformClick()
                     Dim page As frmFramPayImport = ImportPage()
@@ -284,16 +286,17 @@ Public Class OnlineTests
                     page.Button2.PerformClick()
                     Assert.Empty(Db("SELECT * FROM M2").Rows)
 
-                    ClickCell(page.DataGridView1, 0, 0)
+                    ' Rows 1, 2 and 4 stay checked.
+                    ClickCell(page.DataGridView1, 2, 0)
                     page.Button2.PerformClick()
                     ' Nothing left checked.
                     page.Button2.PerformClick()
                     Pump()
                     Assert.Equal({"|未設定項目があります。ご確認ください。", "登録完了|登録完了しました。", "|登録する行を選択してください。"}, Seen.Skip(2))
-                    Assert.Equal({"牛乳"}, Db("SELECT c3 FROM M2").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+                    Assert.Equal({"卵", "牛乳", "石鹸"}, Db("SELECT c3 FROM M2 ORDER BY c3").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
                     Assert.Contains("|内訳内容=パン|", Shown(page.DataGridView1).Single())
-                    ' The entry with id 1 stays on the service: only the registered one is removed.
-                    Assert.Equal({Entry(1, 0, 0, "パン", piece, 1, 250, 0, cash, "", "2024/05/04")}, svc.Entries)
+                    ' The entry with id 3 stays on the service: only the registered ones are removed.
+                    Assert.Equal({Entry(3, 0, 0, "パン", piece, 1, 250, 0, cash, "", "2024/05/04")}, svc.Entries)
                 End Using
             End Sub)
     End Sub
@@ -500,11 +503,15 @@ Public Class OnlineTests
                     File.WriteAllLines(Path.Combine(svc.Folder, "users.csv"), {Email & ",99,hanako@x.jp,zzz,花子"})
                     Dim marks As String = Nothing
                     OnlineUser(main, Sub(u)
+                                         ' Without a password the member is not sent.
+                                         Pick(u.DataGridView1, "太郎")
+                                         AnswerLogin()
+                                         AnswerMessage(DialogResult.OK)
+                                         u.btnOnlineUP.PerformClick()
                                          Pick(u.DataGridView1, "太郎")
                                          AnswerPassword("pw1234")
                                          u.btnEdit.PerformClick()
                                          Pick(u.DataGridView1, "太郎")
-                                         AnswerLogin()
                                          AnswerMessage(DialogResult.OK)
                                          u.btnOnlineUP.PerformClick()
                                          Pick(u.DataGridView1, "花子")
@@ -515,7 +522,8 @@ Public Class OnlineTests
                                          u.btnOnlineUP.PerformClick()
                                          marks = String.Join(",", u.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(5).Value))
                                      End Sub)
-                    Assert.Equal({"製品登録", "オンラインユーザーの設定", "パスワード設定", "オンラインログイン", "|オンラインマスターの同期が完了しました。",
+                    Assert.Equal({"製品登録", "オンラインユーザーの設定", "オンラインログイン", "|オンラインユーザー作成するには、パスワードを設定ください",
+                                  "パスワード設定", "|オンラインマスターの同期が完了しました。",
                                   "パスワード設定", "|失敗：すでに同じユーザーIDが存在します。違うユーザーIDを指定してください。"}, Seen)
                     Assert.Equal("◎,X", marks)
                     Assert.Equal({"◎", "X"}, Db("SELECT upflg FROM M4 ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0)))

@@ -116,12 +116,16 @@ Public Class ReportPagesTests
         Run(Sub()
                 Dim main As MainWindow = Fresh.Login()
                 Entries()
+                ' An account with income and no expense.
+                Master(3, "現金", 3, "40")
+                Income(Salary, 10000, Y & "/03/01", 3)
                 Dim page As frmAccountForm = Open(Of frmAccountForm)(main.ToolStripAccount)
                 Dim grid As DataGridView = page.DataGridView2
                 Assert.Equal("口座名称|入金|出金|残高", Headers(grid))
                 Assert.Equal("銀行|" & C(1100999) & "|" & C(10000) & "|" & C(1090999), Row(grid, 0))
                 Assert.Equal("財布|" & C(20000) & "|" & C(5277) & "|" & C(14723), Row(grid, 1))
-                Assert.Equal("合計|" & C(1120999) & "|" & C(15277) & "|" & C(1105722), Row(grid, 2))
+                Assert.EndsWith("|" & C(10000), Row(grid, 2))
+                Assert.Equal("合計|" & C(1130999) & "|" & C(15277) & "|" & C(1115722), Row(grid, 3))
                 Assert.Empty(Seen)
             End Sub)
     End Sub
@@ -131,12 +135,15 @@ Public Class ReportPagesTests
         Run(Sub()
                 Dim main As MainWindow = Fresh.Login()
                 Entries()
+                Master(3, "現金", 3, "40")
+                Income(Salary, 10000, Y & "/03/01", 3)
                 Dim page As frmAccountForm = Open(Of frmAccountForm)(main.ToolStripAccount)
                 page.TabControl1.SelectedIndex = 1
                 page.btnQueryPlan.PerformClick()
                 Assert.Equal("銀行|" & C(1100000) & "|" & C(10000) & "|" & C(1090000), Row(page.DataGridView1, 0))
                 Assert.Equal("財布|" & C(20000) & "|" & C(4500) & "|" & C(15500), Row(page.DataGridView1, 1))
-                Assert.Equal("合計|" & C(1120000) & "|" & C(14500) & "|" & C(1105500), Row(page.DataGridView1, 2))
+                Assert.EndsWith("|" & C(10000), Row(page.DataGridView1, 2))
+                Assert.Equal("合計|" & C(1130000) & "|" & C(14500) & "|" & C(1115500), Row(page.DataGridView1, 3))
                 ' The first account's months come with the query.
                 Assert.Equal("銀行", page.lblAccount.Text)
                 Assert.Equal("月次|収入実績|支出実績|残高実績", Headers(page.DataGridView3))

@@ -55,7 +55,7 @@ Namespace Global.Musashi.RprtNET
                 For Each table As KeyValuePair(Of String, SortedDictionary(Of Integer, SortedDictionary(Of Integer, String))) In dicCells
                     y += 10
                     Dim lastColumn As Integer = 0
-                    Dim widest As Single = 1
+                    Dim widest As Single = 0
                     For Each r As SortedDictionary(Of Integer, String) In table.Value.Values
                         lastColumn = Math.Max(lastColumn, r.Keys.Max())
                         For Each text As String In r.Values
@@ -64,7 +64,7 @@ Namespace Global.Musashi.RprtNET
                     Next
                     Dim cellWidth As Single = 515.0F / (lastColumn + 1)
                     ' The cells' type shrinks, down to 5 points, until the widest text fits its cell.
-                    Using fntCell As New Font(fnt.FontFamily, Math.Max(5.0F, fnt.Size * Math.Min(1.0F, cellWidth / widest)))
+                    Using fntCell As New Font(fnt.FontFamily, Math.Max(5.0F, fnt.Size * Math.Min(1.0F, cellWidth / (widest + 6))))
                         For Each r As KeyValuePair(Of Integer, SortedDictionary(Of Integer, String)) In table.Value
                             For Each c As KeyValuePair(Of Integer, String) In r.Value
                                 Dim rect As New RectangleF(40 + c.Key * cellWidth, y, cellWidth, rowHeight)

@@ -36,11 +36,12 @@ Public Class Printed
     ''' </summary>
     Public Shared Function OnPaper(ByVal print As Action) As String
         Dim folder As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim pdfs As Func(Of String()) = Function() If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {})
         Drain()
-        Dim before As New HashSet(Of String)(If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {}))
+        Dim before As New HashSet(Of String)(pdfs())
         print()
         Drain()
-        Dim made As String() = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {}).Where(Function(f) Not before.Contains(f)).ToArray()
+        Dim made As String() = pdfs().Where(Function(f) Not before.Contains(f)).ToArray()
         Assert.True(made.Length = 1, made.Length & " print jobs reached the printer")
         Return Shell("pdftotext", "-layout """ & made(0) & """ -")
     End Function

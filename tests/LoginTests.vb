@@ -15,6 +15,7 @@ Public Class LoginTests
                 Threading.Thread.Sleep(200)
             Loop
             program.Kill()
+            program.WaitForExit()
         End Using
         For Each db As String In {"m.mdb", "mds.mdb", "Scheduler.mdb"}
             Assert.True(File.Exists(Path.Combine(root, db)), db)

@@ -1063,67 +1063,41 @@ Public Class frmFramPay
 
         If objSaveDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim sr As StreamWriter = New StreamWriter(objSaveDialog.FileName, False, System.Text.Encoding.GetEncoding(932))
+            Dim grid As DataGridView = Nothing
             If TabControl1.TabPages(0).Focus Then
-                r = 0
-
-                While r <= DataGridView1.Rows.Count - 1
-                    strbuf = ""
-
-                    If r = 0 Then
-                        Index = 0
-                        While Index <= DataGridView1.ColumnCount - 1
-                            If DataGridView1.Columns(Index).Visible Then
-                                strbuf = strbuf & DataGridView1.Columns(Index).HeaderText & ","
-                            End If
-                            Index += 1
-                        End While
-                    End If
-                    sr.Write(strbuf & vbNewLine)
-
-                    strbuf = ""
-
-                    Index = 0
-                    While Index <= DataGridView1.ColumnCount - 1
-                        If DataGridView1.Columns(Index).Visible Then
-                            strbuf = strbuf & DataGridView1.Rows(r).Cells(Index).Value & ","
-                        End If
-                        Index += 1
-                    End While
-
-                    sr.Write(strbuf)
-                    r += 1
-                End While
+                grid = DataGridView1
             ElseIf (TabControl1.TabPages(1).Focus) Then
-                r = 0
+                grid = DataGridView2
+            End If
+            r = 0
 
-                While r <= DataGridView2.Rows.Count - 1
-                    strbuf = ""
+            While grid IsNot Nothing AndAlso r <= grid.Rows.Count - 1
+                strbuf = ""
 
-                    If r = 0 Then
-                        Index = 0
-                        While Index <= DataGridView2.ColumnCount - 1
-                            If DataGridView2.Columns(Index).Visible Then
-                                strbuf = strbuf & DataGridView2.Columns(Index).HeaderText & ","
-                            End If
-                            Index += 1
-                        End While
-                    End If
-                    sr.Write(strbuf & vbNewLine)
-
-                    strbuf = ""
-
+                If r = 0 Then
                     Index = 0
-                    While Index <= DataGridView2.ColumnCount - 1
-                        If DataGridView2.Columns(Index).Visible Then
-                            strbuf = strbuf & DataGridView2.Rows(r).Cells(Index).Value & ","
+                    While Index <= grid.ColumnCount - 1
+                        If grid.Columns(Index).Visible Then
+                            strbuf = strbuf & grid.Columns(Index).HeaderText & ","
                         End If
                         Index += 1
                     End While
+                End If
+                sr.Write(strbuf & vbNewLine)
 
-                    sr.Write(strbuf)
-                    r += 1
+                strbuf = ""
+
+                Index = 0
+                While Index <= grid.ColumnCount - 1
+                    If grid.Columns(Index).Visible Then
+                        strbuf = strbuf & grid.Rows(r).Cells(Index).Value & ","
+                    End If
+                    Index += 1
                 End While
-            End If
+
+                sr.Write(strbuf)
+                r += 1
+            End While
 
             sr.Close()
         End If

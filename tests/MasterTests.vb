@@ -56,6 +56,28 @@ Public Class MasterTests
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(index).FormattedValue)).ToArray()
     End Function
 
+    ''' <summary>
+    ''' In a name-and-order master dialog: saves name twice (the second is refused as a duplicate),
+    ''' renames it through the grid in edit mode, and checks the list and the messages.
+    ''' </summary>
+    Private Shared Sub SaveTwiceAndRename(ByVal f As Form, ByVal name As String, ByVal renamed As String)
+        Dim find As Func(Of String, Control) = Function(n) f.Controls.Find(n, True).Single()
+        Dim grid As DataGridView = CType(find("DataGridView1"), DataGridView)
+        For Each order As String In {"1", "2"}
+            find("txtCatgory").Text = name
+            find("txtOrder").Text = order
+            CType(find("btnSave"), Button).PerformClick()
+        Next
+        Assert.Equal({name}, Column(grid, 1))
+
+        CType(find("rdbEdit"), RadioButton).Checked = True
+        EditCell(grid, 0, 1, renamed)
+        CType(find("btnCommit"), Button).PerformClick()
+        CType(find("rdbNew"), RadioButton).Checked = True
+        Assert.Equal({renamed}, Column(grid, 1))
+        Assert.Equal({Duplicate, Saved}, Seen)
+    End Sub
+
     <Fact>
     Public Sub ManageShowsTenButtonsEachOpeningItsMasterDialog()
         Run(Sub()
@@ -218,20 +240,7 @@ Public Class MasterTests
                 Work(Of frmMasterCatg)(page, "収入項目マスター登録",
                     Sub(f)
                         Assert.Empty(Column(f.DataGridView1, 1))
-                        f.txtCatgory.Text = "雑収入"
-                        f.txtOrder.Text = "1"
-                        f.btnSave.PerformClick()
-                        f.txtCatgory.Text = "雑収入"
-                        f.txtOrder.Text = "2"
-                        f.btnSave.PerformClick()
-                        Assert.Equal({"雑収入"}, Column(f.DataGridView1, 1))
-
-                        f.rdbEdit.Checked = True
-                        EditCell(f.DataGridView1, 0, 1, "給与")
-                        f.btnCommit.PerformClick()
-                        f.rdbNew.Checked = True
-                        Assert.Equal({"給与"}, Column(f.DataGridView1, 1))
-                        Assert.Equal({Duplicate, Saved}, Seen)
+                        SaveTwiceAndRename(f, "雑収入", "給与")
                     End Sub)
                 Work(Of frmMasterCatg)(page, "支出項目マスター登録",
                     Sub(f) Assert.Equal({"雑収入"}, Column(f.DataGridView1, 1)))
@@ -243,20 +252,7 @@ Public Class MasterTests
         Run(Sub()
                 Work(Of frmItemUnit)(OpenManage(), "項目単位マスター登録",
                     Sub(f)
-                        f.txtCatgory.Text = "個"
-                        f.txtOrder.Text = "1"
-                        f.btnSave.PerformClick()
-                        f.txtCatgory.Text = "個"
-                        f.txtOrder.Text = "2"
-                        f.btnSave.PerformClick()
-                        Assert.Equal({"個"}, Column(f.DataGridView1, 1))
-
-                        f.rdbEdit.Checked = True
-                        EditCell(f.DataGridView1, 0, 1, "本")
-                        f.btnCommit.PerformClick()
-                        f.rdbNew.Checked = True
-                        Assert.Equal({"本"}, Column(f.DataGridView1, 1))
-                        Assert.Equal({Duplicate, Saved}, Seen)
+                        SaveTwiceAndRename(f, "個", "本")
                     End Sub)
             End Sub)
     End Sub
@@ -266,20 +262,7 @@ Public Class MasterTests
         Run(Sub()
                 Work(Of frmSalaryDetail)(OpenManage(), "給与（支給項目）マスター登録",
                     Sub(f)
-                        f.txtCatgory.Text = "基本給"
-                        f.txtOrder.Text = "1"
-                        f.btnSave.PerformClick()
-                        f.txtCatgory.Text = "基本給"
-                        f.txtOrder.Text = "2"
-                        f.btnSave.PerformClick()
-                        Assert.Equal({"基本給"}, Column(f.DataGridView1, 1))
-
-                        f.rdbEdit.Checked = True
-                        EditCell(f.DataGridView1, 0, 1, "本給")
-                        f.btnCommit.PerformClick()
-                        f.rdbNew.Checked = True
-                        Assert.Equal({"本給"}, Column(f.DataGridView1, 1))
-                        Assert.Equal({Duplicate, Saved}, Seen)
+                        SaveTwiceAndRename(f, "基本給", "本給")
                     End Sub)
             End Sub)
     End Sub
@@ -297,20 +280,7 @@ Public Class MasterTests
                 Work(Of frmSalaryDetail2)(page, "給与（控除項目）マスター登録",
                     Sub(f)
                         Assert.Empty(Column(f.DataGridView1, 1))
-                        f.txtCatgory.Text = "調整額"
-                        f.txtOrder.Text = "1"
-                        f.btnSave.PerformClick()
-                        f.txtCatgory.Text = "調整額"
-                        f.txtOrder.Text = "2"
-                        f.btnSave.PerformClick()
-                        Assert.Equal({"調整額"}, Column(f.DataGridView1, 1))
-
-                        f.rdbEdit.Checked = True
-                        EditCell(f.DataGridView1, 0, 1, "所得税")
-                        f.btnCommit.PerformClick()
-                        f.rdbNew.Checked = True
-                        Assert.Equal({"所得税"}, Column(f.DataGridView1, 1))
-                        Assert.Equal({Duplicate, Saved}, Seen)
+                        SaveTwiceAndRename(f, "調整額", "所得税")
                     End Sub)
                 Work(Of frmSalaryDetail)(page, "給与（支給項目）マスター登録",
                     Sub(f) Assert.Equal({"調整額"}, Column(f.DataGridView1, 1)))

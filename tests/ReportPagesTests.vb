@@ -437,8 +437,15 @@ Public Class ReportPagesTests
                 Dim page As frmCharge = Open(Of frmCharge)(main.ToolStripButton1)
                 Dim printed As New Printed(page.PrintDocument1, page.PrintControl1)
                 main.ToolStripMenuItem.PerformClick()
-                AnswerPreview()
+                Dim shown As New List(Of Bitmap)
+                AnswerPreview(shown)
                 main.PToolStripMenuItem.PerformClick()
+                ' The preview's page shows text in every row of its table, the header's two lines
+                ' (its titles wrap) in a row of their height.
+                Dim ink As List(Of Integer) = Printed.TableRowInk(shown.Single())
+                Assert.Equal(4, ink.Count)
+                Assert.DoesNotContain(0, ink)
+                Assert.True(ink(0) > ink(1) * 3 / 2, "header row ink " & ink(0) & ", member row " & ink(1))
                 Assert.Equal(2, printed.Pages.Count)
                 For Each sheet As String In printed.Pages
                     Assert.StartsWith("FramPayA3_3" & vbLf, sheet)

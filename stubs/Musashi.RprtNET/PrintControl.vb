@@ -38,38 +38,52 @@ Namespace Global.Musashi.RprtNET
             dicCells(table)(row)(column) = value
         End Sub
 
-        ''' <summary>Lays the page out in points (an A4 sheet is 595 wide): Mono's printer places text
-        ''' in points whatever the page unit, so lines and text only meet, and text drawn into a cell
-        ''' only reaches the paper, when the page unit is the point.</summary>
+        ''' <summary>Lays the page out in points (an A4 sheet is 595 wide). Mono places text in the
+        ''' device's own unit whatever the page unit: a point on the printer, a pixel on the bitmap
+        ''' that its print preview draws (the only one of the two whose clip it knows). So the page
+        ''' unit is the point on the printer, and the pixel scaled to points on the preview, and
+        ''' lines and text meet on both.</summary>
         Public Sub PrintPage(ByVal g As Graphics)
             g.PageUnit = GraphicsUnit.Point
+            If Not g.VisibleClipBounds.IsEmpty Then
+                g.PageUnit = GraphicsUnit.Pixel
+                g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
+            End If
             Dim y As Single = 40
             Using fntHead As New Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold), fnt As New Font(FontFamily.GenericSansSerif, 8)
                 g.DrawString(strLayout, fntHead, Brushes.Black, 40, y)
-                y += fntHead.GetHeight(g) + 10
+                y += fntHead.GetHeight(72) + 10
                 For Each kv As KeyValuePair(Of String, String) In lstFields
                     g.DrawString(kv.Key & " " & kv.Value, fnt, Brushes.Black, 40, y)
-                    y += fnt.GetHeight(g) + 2
+                    y += fnt.GetHeight(72) + 2
                 Next
-                Dim rowHeight As Single = fnt.GetHeight(g) + 4
                 For Each table As KeyValuePair(Of String, SortedDictionary(Of Integer, SortedDictionary(Of Integer, String))) In dicCells
                     y += 10
-                    Dim lastColumn As Integer = 0
-                    Dim widest As Single = 0
-                    For Each r As SortedDictionary(Of Integer, String) In table.Value.Values
-                        lastColumn = Math.Max(lastColumn, r.Keys.Max())
-                        For Each text As String In r.Values
-                            widest = Math.Max(widest, g.MeasureString(text, fnt).Width)
-                        Next
-                    Next
-                    Dim cellWidth As Single = 515.0F / (lastColumn + 1)
-                    ' The cells' type shrinks, down to 5 points, until the widest text fits its cell.
-                    Using fntCell As New Font(fnt.FontFamily, Math.Max(5.0F, fnt.Size * Math.Min(1.0F, cellWidth / (widest + 6))))
+                    Dim cellWidth As Single = 515.0F / (table.Value.Values.Max(Function(r) r.Keys.Max()) + 1)
+                    ' The cells' type shrinks, half a point at a time down to 5 points, until the widest
+                    ' text fits its cell; text still wider is broken into lines, and a row is as high as
+                    ' its most lines.
+                    Dim size As Single = fnt.Size
+                    Do While size > 5
+                        Using fntTry As New Font(fnt.FontFamily, size)
+                            If Widest(g, table.Value, fntTry) <= cellWidth - 2 Then Exit Do
+                        End Using
+                        size -= 0.5F
+                    Loop
+                    Using fntCell As New Font(fnt.FontFamily, size)
+                        Dim lineHeight As Single = fntCell.GetHeight(72) + 2
                         For Each r As KeyValuePair(Of Integer, SortedDictionary(Of Integer, String)) In table.Value
+                            Dim lines As New Dictionary(Of Integer, List(Of String))
                             For Each c As KeyValuePair(Of Integer, String) In r.Value
-                                Dim rect As New RectangleF(40 + c.Key * cellWidth, y, cellWidth, rowHeight)
-                                g.DrawRectangle(Pens.Gray, rect.X, rect.Y, rect.Width, rect.Height)
-                                g.DrawString(c.Value, fntCell, Brushes.Black, rect)
+                                lines(c.Key) = Wrap(g, c.Value, fntCell, cellWidth - 2)
+                            Next
+                            Dim rowHeight As Single = lines.Values.Max(Function(l) l.Count) * lineHeight + 2
+                            For Each c As KeyValuePair(Of Integer, List(Of String)) In lines
+                                Dim x As Single = 40 + c.Key * cellWidth
+                                g.DrawRectangle(Pens.Gray, x, y, cellWidth, rowHeight)
+                                For i As Integer = 0 To c.Value.Count - 1
+                                    g.DrawString(c.Value(i), fntCell, Brushes.Black, x + 1, y + 1 + i * lineHeight)
+                                Next
                             Next
                             y += rowHeight
                         Next
@@ -77,6 +91,23 @@ Namespace Global.Musashi.RprtNET
                 Next
             End Using
         End Sub
+
+        ''' <summary>The width of the widest text of a table's cells in the font.</summary>
+        Private Shared Function Widest(ByVal g As Graphics, ByVal rows As SortedDictionary(Of Integer, SortedDictionary(Of Integer, String)), ByVal fnt As Font) As Single
+            Return rows.Values.SelectMany(Function(r) r.Values).Max(Function(text) g.MeasureString(text, fnt).Width)
+        End Function
+
+        ''' <summary>Breaks text into lines no wider than width, a character at a time (Japanese has no spaces).</summary>
+        Private Shared Function Wrap(ByVal g As Graphics, ByVal text As String, ByVal fnt As Font, ByVal width As Single) As List(Of String)
+            Dim lines As New List(Of String) From {""}
+            For Each ch As Char In text
+                If lines(lines.Count - 1) <> "" AndAlso g.MeasureString(lines(lines.Count - 1) & ch, fnt).Width > width Then
+                    lines.Add("")
+                End If
+                lines(lines.Count - 1) &= ch
+            Next
+            Return lines
+        End Function
 
     End Class
 

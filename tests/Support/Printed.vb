@@ -55,6 +55,34 @@ Public Class Printed
         Throw New TimeoutException("the print queue does not drain")
     End Sub
 
+    ''' <summary>
+    ''' For each row of the table on a page image that the preview drew, top to bottom, how many
+    ''' pixel rows hold black (its text): the rows lie between the table's borders, gray lines
+    ''' across most of the page, which may be more than one pixel row thick.
+    ''' </summary>
+    Public Shared Function TableRowInk(ByVal page As Bitmap) As List(Of Integer)
+        Dim rows As New List(Of Integer)
+        Dim ink As Integer = 0, height As Integer = -1
+        For y As Integer = 0 To page.Height - 1
+            Dim inked As Integer = 0
+            Dim black As Boolean = False
+            For x As Integer = 0 To page.Width - 1
+                Dim c As Color = page.GetPixel(x, y)
+                If c.R < 230 Then inked += 1
+                If c.R < 100 AndAlso c.G < 100 AndAlso c.B < 100 Then black = True
+            Next
+            If inked > page.Width * 0.7 Then
+                If height > 2 Then rows.Add(ink)
+                ink = 0
+                height = 0
+            ElseIf height >= 0 Then
+                height += 1
+                If black Then ink += 1
+            End If
+        Next
+        Return rows
+    End Function
+
     Private Shared Function Shell(ByVal program As String, ByVal arguments As String) As String
         Dim start As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
         Using p As Process = Process.Start(start)

@@ -85,10 +85,21 @@ Public Module Ui
         Answer(Sub(f) f.DialogResult = result)
     End Sub
 
-    ''' <summary>The next modal dialog is a print preview: closed once it has drawn its pages.</summary>
-    Public Sub AnswerPreview()
+    ''' <summary>
+    ''' The next modal dialog is a print preview: closed once it has drawn its pages, whose images
+    ''' are copied into pages when it is given.
+    ''' </summary>
+    Public Sub AnswerPreview(Optional ByVal pages As List(Of Bitmap) = Nothing)
         Answer(Sub(f)
                    Pump(500)
+                   If pages IsNot Nothing Then
+                       ' Mono's preview control keeps the images it shows in page_infos.
+                       Dim control As PrintPreviewControl = CType(f, PrintPreviewDialog).PrintPreviewControl
+                       Dim infos As Object = GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(control)
+                       For Each info As Printing.PreviewPageInfo In CType(infos, IEnumerable)
+                           pages.Add(New Bitmap(info.Image))
+                       Next
+                   End If
                    f.Close()
                End Sub)
     End Sub

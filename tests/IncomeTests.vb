@@ -253,9 +253,17 @@ Public Class IncomeTests
                 page.txtYear.Value = Today.Year - 1
                 ClickTab(page.TabControl1, 2)
                 Dim preview As New Printed(page.PrintDocument1, page.PrintControl1)
-                AnswerPreview()
+                Dim shown As New List(Of Bitmap)
+                AnswerPreview(shown)
                 main.PToolStripMenuItem.PerformClick()
 
+                ' The tab's print routine draws each page twice: the preview still shows it once,
+                ' as many table rows as the page holds, each with its text.
+                For i As Integer = 0 To 1
+                    Dim ink As List(Of Integer) = Printed.TableRowInk(shown(i))
+                    Assert.Equal(Regex.Matches(preview.Pages(i), "^\[(\d+),", RegexOptions.Multiline).Cast(Of Match).Select(Function(m) m.Groups(1).Value).Distinct().Count(), ink.Count)
+                    Assert.DoesNotContain(0, ink)
+                Next
                 Dim names As New List(Of String) From {"給与明細項目", "支給項目合計", "控除項目合計", "手取額合計", "収入-支給項目", "基本給", "残業手当", "支払-控除項目", "所得税", "健康保険"}
                 names.AddRange(Enumerable.Range(1, 15).Select(Function(i) "手当" & i))
                 names.AddRange(Enumerable.Range(1, 15).Select(Function(i) "控除" & i))

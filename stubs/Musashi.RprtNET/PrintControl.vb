@@ -42,8 +42,10 @@ Namespace Global.Musashi.RprtNET
         ''' device's own unit whatever the page unit: a point on the printer, a pixel on the bitmap
         ''' that its print preview draws (the only one of the two whose clip it knows). So the page
         ''' unit is the point on the printer, and the pixel scaled to points on the preview, and
-        ''' lines and text meet on both.</summary>
+        ''' lines and text meet on both. The Graphics is left as it was handed in, so a page
+        ''' drawn twice is the same page.</summary>
         Public Sub PrintPage(ByVal g As Graphics)
+            Dim state As Drawing2D.GraphicsState = g.Save()
             g.PageUnit = GraphicsUnit.Point
             If Not g.VisibleClipBounds.IsEmpty Then
                 g.PageUnit = GraphicsUnit.Pixel
@@ -90,6 +92,7 @@ Namespace Global.Musashi.RprtNET
                     End Using
                 Next
             End Using
+            g.Restore(state)
         End Sub
 
         ''' <summary>The width of the widest text of a table's cells in the font.</summary>

@@ -23,12 +23,15 @@ Public Class ClassLog
 
             End If
 
-            ' Write a string to the file.
-            sw.WriteLine(Now.ToString & " " & strMsg)
+            Try
+                ' Write a string to the file.
+                sw.WriteLine(Now.ToString & " " & strMsg)
 
-            ' Finish writing to the file.
-            sw.Flush()
-            sw.Close()
+                ' Finish writing to the file.
+                sw.Flush()
+            Finally
+                sw.Close()
+            End Try
 
         Catch e As Exception
             ' Write failures go only to the console.

@@ -56,8 +56,12 @@ Public Class ComDataProcDS
 
             Dim myreader As OleDbDataReader = dsCmd.ExecuteReader
             If myreader.Read = True Then
+                myreader.Close()
+                cn.Close()
                 Return True
             Else
+                myreader.Close()
+                cn.Close()
                 Return False
             End If
 
@@ -65,9 +69,8 @@ Public Class ComDataProcDS
             cn.Close()
             'Dialog Output
             MessageBox.Show(ex.Message, "エラー通知")
-            ' An error here returns False, which PlanInsert reads as "not registered" and goes on
-            ' to insert.
-            Return False
+            ' An error here returns True, so PlanInsert does not go on to insert.
+            Return True
         End Try
 
     End Function
@@ -275,6 +278,8 @@ Public Class ComDataProcDS
 
             End If
 
+            Return True
+
         Catch ex As Exception
             'Dialog Output
             MessageBox.Show(ex.Message)
@@ -434,6 +439,8 @@ Public Class ComDataProcDS
             SQLstr &= ",?"
             SQLstr &= ",?"
             SQLstr &= ")"
+
+            Tran = Nothing
 
             'Instantiate a new OleDbConnection...
             cn = New OleDbConnection(CONNSTRING)
@@ -602,6 +609,7 @@ Public Class ComDataProcDS
 
             'Commit the transaction...
             Tran.Commit()
+            Tran = Nothing
 
             'Close the Connection...
             cn.Close()
@@ -613,7 +621,9 @@ Public Class ComDataProcDS
             MessageBox.Show(ex.Message)
 
             'We have an error, so "roll-back" the transaction...
-            Tran.Rollback()
+            If Tran IsNot Nothing Then
+                Tran.Rollback()
+            End If
 
             'Close the Connection...
             cn.Close()

@@ -34,5 +34,7 @@ Public Class DataGridBoolColumnColor : Inherits DataGridBoolColumn
         backBrush = New SolidBrush(_CellBackColor)
 
         MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
+        foreBrush.Dispose()
+        backBrush.Dispose()
     End Sub
 End Class

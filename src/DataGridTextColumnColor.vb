@@ -32,6 +32,11 @@ Public Class DataGridTextColumnColor : Inherits DataGridTextBoxColumn
         foreBrush = New SolidBrush(_CellForeColor)
         backBrush = New SolidBrush(_CellBackColor)
 
-        MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
+        Try
+            MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
+        Finally
+            foreBrush.Dispose()
+            backBrush.Dispose()
+        End Try
     End Sub
 End Class

@@ -338,7 +338,7 @@ Partial Public Class MainWindow
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         If strActiveControlName = "frmFramPay" Then
             Dim uc As New frmFramPay
-            uc = Panel1.Controls(strActiveControlName)
+            uc = frm
 
             uc.btnCsv_Click(sender, e)
         ElseIf strActiveControlName = "ucImcomeAndPay" Then
@@ -678,8 +678,10 @@ Partial Public Class MainWindow
             bmp.Save("Screen.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
         End If
         ' Runs whether or not a bitmap was saved, so it opens whatever Screen.jpg is already in
-        ' the working directory.
-        System.Diagnostics.Process.Start("Screen.jpg")
+        ' the working directory, if there is one.
+        If System.IO.File.Exists("Screen.jpg") Then
+            System.Diagnostics.Process.Start("Screen.jpg")
+        End If
     End Sub
 
     Private Sub 最新版のチェックToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemNewVer.Click

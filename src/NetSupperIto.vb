@@ -28,10 +28,10 @@ Public Class NetSupperIto
                 ' th 1 for the purchase date and th 4 for the payment method. Any exception is
                 ' reported with the same message below.
                 For Each mElement In WebBrowser1.Document.GetElementsByTagName("table")
-                    If mElement.GetElementsByTagName("th")(0).InnerText = "伝票番号" Then
+                    If mElement.GetElementsByTagName("th").Count > 0 AndAlso mElement.GetElementsByTagName("th")(0).InnerText = "伝票番号" Then
                         MyCode = mElement.GetElementsByTagName("td")(0).InnerText
                     End If
-                    If mElement.GetElementsByTagName("th")(1).InnerText = "購入日時" Then
+                    If mElement.GetElementsByTagName("th").Count > 1 AndAlso mElement.GetElementsByTagName("th")(1).InnerText = "購入日時" Then
                         myDate = mElement.GetElementsByTagName("td")(1).InnerText
                         If myDate <> "" Then
                             ' Only the first 11 characters go to CDate, which parses with the
@@ -39,7 +39,7 @@ Public Class NetSupperIto
                             myDate = Format(CDate(myDate.Substring(0, 11)), "yyyy/MM/dd")
                         End If
                     End If
-                    If mElement.GetElementsByTagName("th")(4).InnerText = "お支払い方法" Then
+                    If mElement.GetElementsByTagName("th").Count > 4 AndAlso mElement.GetElementsByTagName("th")(4).InnerText = "お支払い方法" Then
                         myZyoutai = mElement.GetElementsByTagName("td")(4).InnerText
                         If myZyoutai <> "" Then
                             ' MyCode must already hold the slip number, so the slip table has to
@@ -51,7 +51,7 @@ Public Class NetSupperIto
                         MessageBox.Show("取込みできません、注文履歴ページがただしく選択されておりません。")
                         Exit For
                     End If
-                    If mElement.GetElementsByTagName("th")(0).InnerText = "商品名" Then
+                    If mElement.GetElementsByTagName("th").Count > 0 AndAlso mElement.GetElementsByTagName("th")(0).InnerText = "商品名" Then
                         myProduct = ""
                         ' Product cells are read in groups of four. Cell 0 is the name, cell 1 is
                         ' held, cell 2 writes the row, and cell 3 is skipped. myCount is not reset
@@ -70,13 +70,13 @@ Public Class NetSupperIto
                                 myWriter.Write(mElement2.InnerText.Trim(","c))
                             End If
                             If myCount = 1 Then
-                                myProduct = mElement2.InnerText.Trim(","c).Trim("円"c)
+                                myProduct = mElement2.InnerText.Replace(",", "").Trim("円"c)
                             End If
                             If myCount = 2 Then
                                 myWriter.Write(",")
                                 myWriter.Write("25")
                                 myWriter.Write(",")
-                                myWriter.Write(mElement2.InnerText.Trim("円"c).Trim(","c))
+                                myWriter.Write(mElement2.InnerText.Trim("円"c).Replace(",", ""))
                                 myWriter.Write(",")
                                 ' Row layout is 0,0,0,name,25,cell 2,cell 1,85,0,note,date.
                                 myWriter.Write(myProduct)

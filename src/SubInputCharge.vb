@@ -58,8 +58,12 @@ Public Class SubInputCharge
             prms.Add("s", subid)
             ' The email and password come from saved settings and are sent with the amount and id
             ' as form fields.
-            Dim resData As Byte() = client.UploadValues(url, prms)
-            client.Dispose()
+            Dim resData As Byte()
+            Try
+                resData = client.UploadValues(url, prms)
+            Finally
+                client.Dispose()
+            End Try
             Dim resText As String = System.Text.Encoding.UTF8.GetString(resData)
             Dim success As Byte() = {10, 79, 75}
             Dim fail As Byte() = {10, 83, 65, 77, 69, 73, 68}
@@ -90,15 +94,15 @@ Public Class SubInputCharge
 
             Dim strDate As String = ""
 
-            ' Every early exit below leaves the result as Cancel; only a successful insert sets
-            ' OK.
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            ' Every early exit below leaves the result as None so the form stays open; only a
+            ' successful insert sets OK.
+            Me.DialogResult = Windows.Forms.DialogResult.None
             If Not IsNumeric(TextBox1.Text) Then
                 MessageBox.Show("チャージ金額を必ず入力していください。")
                 Exit Sub
             End If
-            ' IsNumeric already rejects an empty box, so this check only catches a literal "0".
-            If TextBox1.Text = "" Or TextBox1.Text = "0" Then
+            ' IsNumeric already rejects an empty box, so this check only catches an amount of zero.
+            If TextBox1.Text = "" OrElse CInt(TextBox1.Text) = 0 Then
                 MessageBox.Show("チャージ金額を必ず入力していください。")
                 Exit Sub
             End If
@@ -106,6 +110,7 @@ Public Class SubInputCharge
             If Not My.Settings.bLogin Then
                 Dim fh As New frmOnlineImport()
                 fh.ShowDialog()
+                fh.Dispose()
 
 
             End If
@@ -148,11 +153,11 @@ Public Class SubInputCharge
             ' 月がない場合今日
             If strMonth = "" Then
                 ' With a month set, the date uses today's year and day, e.g. month 4 on day 15
-                ' gives yyyy/04/15; a day past that month's end makes CDate throw.
+                ' gives yyyy/04/15; a day past that month's end becomes the month's last day.
                 strToday = Today
             Else
                 ' 月ある場合その月の今日の日付
-                strToday = Today.Year & "/" & strMonth & "/" & Today.Day
+                strToday = Today.Year & "/" & strMonth & "/" & Math.Min(Today.Day, Date.DaysInMonth(Today.Year, CInt(strMonth)))
 
             End If
 

@@ -555,17 +555,24 @@ Public Class OnlineTests
 
     ' ---------------------------------------------------------------- チャージ管理 → チャージする
 
-    ''' <summary>On チャージ管理, presses チャージする on the member's row, with 5000 typed and 確定 pressed.</summary>
-    Private Shared Sub Charge(ByVal page As frmCharge, ByVal member As String, Optional ByVal login As Boolean = True)
+    ''' <summary>
+    ''' On チャージ管理, presses チャージする on the member's row, with 5000 typed and 確定 pressed.
+    ''' True when the charge was refused and its dialog stayed open for a correction; 閉じる then closes it.
+    ''' </summary>
+    Private Shared Function Charge(ByVal page As frmCharge, ByVal member As String, Optional ByVal login As Boolean = True) As Boolean
+        Dim stayedOpen As Boolean
         Pick(page.DataGridView2, member)
         Answer(Sub(f)
-                   Dim charge As SubInputCharge = CType(f, SubInputCharge)
-                   charge.TextBox1.Text = "5000"
-                   charge.btnOk.PerformClick()
+                   Dim dialog As SubInputCharge = CType(f, SubInputCharge)
+                   dialog.TextBox1.Text = "5000"
+                   dialog.btnOk.PerformClick()
+                   stayedOpen = dialog.DialogResult = DialogResult.None
+                   If stayedOpen Then dialog.Button1.PerformClick()
                End Sub)
         If login Then AnswerLogin()
         page.Button1.PerformClick()
-    End Sub
+        Return stayedOpen
+    End Function
 
     <Fact>
     Public Sub ChargeGoesToTheMembersOnlineAccountAndShowsInTheTotals()
@@ -599,8 +606,8 @@ Public Class OnlineTests
                 AddPerson("F", "花子")
                 main.ToolStripButton1.PerformClick()
                 Dim page As frmCharge = Application.OpenForms.OfType(Of frmCharge).Single()
-                Charge(page, "花子", login:=False)
-                Charge(page, "花子")
+                Assert.True(Charge(page, "花子", login:=False))
+                Assert.True(Charge(page, "花子"))
                 Pump()
                 Assert.Equal({"製品登録", "チャージ金額入力", "オンラインログイン", "チャージ金額入力", "オンラインログイン",
                               "|オンラインアカウントにチャージするには、先にオンラインユーザー登録してください。"}, Seen)

@@ -105,6 +105,7 @@ Public Class frmAccountList
 
                 Catch ex As Exception
                     ' Rows written before the failing one stay saved.
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & ex.Message, _
                         "保存処理エラー")
                     Exit Sub
@@ -189,6 +190,8 @@ Public Class frmAccountList
             txtCatgory.Text = ""
             txtOrder.Text = ""
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If cn IsNot Nothing Then cn.Close()
             MessageBox.Show(ex.Message, _
                 "エラー通知")
             Exit Sub

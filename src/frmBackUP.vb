@@ -6,6 +6,7 @@ Imports System.Deployment.Application
 Public Class frmBackUP
 
     Private APPDATADIR As String
+    Private busy As Boolean
 
 
     Public Sub New()
@@ -26,6 +27,7 @@ Public Class frmBackUP
         Dim movepath As String = ""
         Dim dataDir As String = APPDATADIR
 
+        If busy Then Exit Sub
 
         ' Drops the last two path segments, e.g. "C:\x\y\z\Data" becomes "C:\x\y"; the path needs
         ' at least two backslashes, or Substring gets -1 and throws.
@@ -37,7 +39,7 @@ Public Class frmBackUP
 
         browse.Description = "フォルダを指定してください"
         browse.RootFolder = System.Environment.SpecialFolder.Desktop 'デスクトップのフォルダ指定'
-        browse.SelectedPath = "C:\Windows"         '初期選択されている状態にするフォルダ名
+        browse.SelectedPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)         '初期選択されている状態にするフォルダ名
         browse.ShowNewFolderButton = True '新しいフォルダを作成するボタン表示
 
 
@@ -51,24 +53,30 @@ Public Class frmBackUP
 
         If Not movepath Is Nothing AndAlso movepath <> "" Then
             Me.ProgressBar1.Visible = True
-            ' With Maximum 60 and Step 2 the bar is full after 30 steps, about 3 seconds; the copy
-            ' then runs at i = 40 on the UI thread.
-            For i = 0 To 59
-                Me.ProgressBar1.PerformStep()
-                ' DoEvents repaints the bar but also handles other clicks, so either button can
-                ' start again inside this loop.
-                System.Windows.Forms.Application.DoEvents()
-                Thread.Sleep(100)
-                If i = 40 Then
-                    ' If the copy throws, the loop stops here and the success message is never
-                    ' shown.
-                    CopyDirectory(dataDir, movepath)
-                End If
-                If i = 59 Then
-                    Me.TextBox1.Visible = True
-                    Me.TextBox1.Text = "バックアップは正常に完了しました。"
-                End If
-            Next i
+            Me.ProgressBar1.Value = 0
+            busy = True
+            Try
+                ' With Maximum 60 and Step 2 the bar is full after 30 steps, about 3 seconds; the copy
+                ' then runs at i = 40 on the UI thread.
+                For i = 0 To 59
+                    Me.ProgressBar1.PerformStep()
+                    ' DoEvents repaints the bar but also handles other clicks; the busy flag keeps
+                    ' either button from starting again inside this loop.
+                    System.Windows.Forms.Application.DoEvents()
+                    Thread.Sleep(100)
+                    If i = 40 Then
+                        ' If the copy throws, the loop stops here and the success message is never
+                        ' shown.
+                        CopyDirectory(dataDir, movepath)
+                    End If
+                    If i = 59 Then
+                        Me.TextBox1.Visible = True
+                        Me.TextBox1.Text = "バックアップは正常に完了しました。"
+                    End If
+                Next i
+            Finally
+                busy = False
+            End Try
         End If
 
 
@@ -129,6 +137,7 @@ Public Class frmBackUP
         Dim movepath As String = ""
         Dim dataDir As String = APPDATADIR
 
+        If busy Then Exit Sub
 
         i = dataDir.LastIndexOf("\")
         dataDir = dataDir.Substring(0, i)
@@ -138,7 +147,7 @@ Public Class frmBackUP
 
         browse.Description = "フォルダを指定してください。"
         browse.RootFolder = System.Environment.SpecialFolder.Desktop 'デスクトップのフォルダ指定'
-        browse.SelectedPath = "C:\Windows"         '初期選択されている状態にするフォルダ名
+        browse.SelectedPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)         '初期選択されている状態にするフォルダ名
         browse.ShowNewFolderButton = True '新しいフォルダを作成するボタン表示
 
 
@@ -152,20 +161,26 @@ Public Class frmBackUP
 
         If Not movepath Is Nothing AndAlso movepath <> "" Then
             Me.ProgressBar1.Visible = True
-            For i = 0 To 59
-                Me.ProgressBar1.PerformStep()
-                System.Windows.Forms.Application.DoEvents()
-                Thread.Sleep(100)
-                If i = 40 Then
-                    ' Same-named files in the data folder are replaced by the backup's; files
-                    ' found only in the data folder are kept.
-                    CopyDirectory(movepath, dataDir)
-                End If
-                If i = 59 Then
-                    Me.TextBox1.Visible = True
-                    Me.TextBox1.Text = "バックアップからデータの復元は正常に完了しました。"
-                End If
-            Next i
+            Me.ProgressBar1.Value = 0
+            busy = True
+            Try
+                For i = 0 To 59
+                    Me.ProgressBar1.PerformStep()
+                    System.Windows.Forms.Application.DoEvents()
+                    Thread.Sleep(100)
+                    If i = 40 Then
+                        ' Same-named files in the data folder are replaced by the backup's; files
+                        ' found only in the data folder are kept.
+                        CopyDirectory(movepath, dataDir)
+                    End If
+                    If i = 59 Then
+                        Me.TextBox1.Visible = True
+                        Me.TextBox1.Text = "バックアップからデータの復元は正常に完了しました。"
+                    End If
+                Next i
+            Finally
+                busy = False
+            End Try
         End If
 
     End Sub

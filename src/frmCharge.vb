@@ -857,6 +857,9 @@ Public Class frmCharge
                 Next
 
 
+                If DataGridView2.Rows.Count > 0 Then
+                    fileWriter.Write(vbCrLf)
+                End If
                 For iCnt = 0 To (DataGridView4.Rows.Count - 1)
                     sFileContense = ""
                     If iCnt = 0 Then
@@ -985,9 +988,9 @@ Public Class frmCharge
             Return
         End If
         If 0 < iTentou Then
-            ' Pages are the whole-page count plus one: 30 rows at 25 per page gives 30 \ 25 + 1 =
-            ' 2 pages. PrintReport counts this down once per page.
-            iPageNumber = (iTentou \ CONSTPAGE) + 1
+            ' Pages are the row count divided by the page size, rounded up: 30 rows at 25 per page
+            ' gives 2 pages, 50 rows gives 2. PrintReport counts this down once per page.
+            iPageNumber = (iTentou + CONSTPAGE - 1) \ CONSTPAGE
         End If
         ' strKubun comes from SetKubun. "V" opens the preview; any other value prints straight
         ' away.
@@ -1124,9 +1127,9 @@ Public Class frmCharge
                             Exit While
                         End If
                     End While
-                    iPageNumber = iPageNumber - 1
                     i = 0
                 End If
+                iPageNumber = iPageNumber - 1
                 ' While pages remain, HasMorePages stays True, so PrintDocument calls this handler
                 ' again for the next page.
                 If iPageNumber > 0 Then

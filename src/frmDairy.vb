@@ -17,7 +17,7 @@ Public Class frmDairy
                 txtImg.Text = arrData(2)
                 ' Same single-space "no photo" rule as when a calendar date is picked.
                 If txtImg.Text <> " " Then
-                    PictureBox2.Image = System.Drawing.Image.FromFile(txtImg.Text)
+                    ShowImage(txtImg.Text)
                 End If
 
             End If
@@ -99,7 +99,7 @@ Public Class frmDairy
             '選択されたファイル名をtxtImgにセットする
             txtImg.Text = dlg.FileName
             ' 画像を描画
-            PictureBox2.Image = System.Drawing.Image.FromFile(txtImg.Text)
+            ShowImage(txtImg.Text)
         End If
     End Sub
 
@@ -115,7 +115,7 @@ Public Class frmDairy
         txtTitle.Text = ""
         txtText.Text = ""
         txtImg.Text = ""
-        PictureBox2.Image = Nothing
+        ClearImage()
 
         ' The entry is looked up by the date text shown in txtToday; save and delete use the same
         ' text as the key.
@@ -128,7 +128,7 @@ Public Class frmDairy
                 txtImg.Text = arrData(2)
                 ' A single space marks "no photo"; any other value is opened as a file path.
                 If txtImg.Text <> " " Then
-                    PictureBox2.Image = System.Drawing.Image.FromFile(txtImg.Text)
+                    ShowImage(txtImg.Text)
                 End If
             End If
         End If
@@ -149,6 +149,23 @@ Public Class frmDairy
             txtTitle.Text = ""
             txtText.Text = ""
             txtImg.Text = ""
+            ClearImage()
         End If
+    End Sub
+
+    Private Sub ClearImage()
+        If PictureBox2.Image IsNot Nothing Then
+            PictureBox2.Image.Dispose()
+        End If
+        PictureBox2.Image = Nothing
+    End Sub
+
+    Private Sub ShowImage(ByVal path As String)
+        ClearImage()
+        Try
+            PictureBox2.Image = System.Drawing.Image.FromFile(path)
+        Catch ex As System.IO.IOException
+        Catch ex As OutOfMemoryException
+        End Try
     End Sub
 End Class

@@ -57,15 +57,24 @@ Public Class DiaryGiftBudgetTests
     Public Sub DiaryEntryIsDeletedAndAMissingOneIsReported()
         Run(Sub()
                 Dim page As frmDairy = Open(Of frmDairy)(Fresh.Login(), Function(m) m.tsbMSDN)
+                Dim png As String = SmallPng()
+                AnswerFile(png)
+                page.txtAdd.PerformClick()
                 page.txtTitle.Text = "買い物"
                 page.txtText.Text = "駅前"
                 page.Button2.PerformClick()
+                ' The photo's file is gone: the entry is still shown, without it.
+                IO.File.Delete(png)
+                page.MonthCalendar1.SetDate(Today.AddDays(-1))
+                page.MonthCalendar1.SetDate(Today)
+                Assert.Equal({"買い物", png}, {page.txtTitle.Text, page.txtImg.Text})
+                Assert.Null(page.PictureBox2.Image)
                 page.Button1.PerformClick()
                 Assert.Equal({"", "", ""}, {page.txtTitle.Text, page.txtText.Text, page.txtImg.Text})
                 Assert.Empty(Diary())
                 page.Button1.PerformClick()
                 Pump()
-                Assert.Equal({"製品登録", "|日記を削除しました", "|削除する日記は存在しません"}, Seen)
+                Assert.Equal({"製品登録", "開くファイルを選択してください", "|日記を削除しました", "|削除する日記は存在しません"}, Seen)
             End Sub)
     End Sub
 

@@ -195,7 +195,7 @@ Public Class frmGiftSub
             End If
 
         Catch ex As Exception
-            cn.Close()
+            If cn IsNot Nothing Then cn.Close()
             MessageBox.Show(ex.Message, "エラー通知")
         End Try
     End Sub
@@ -226,7 +226,14 @@ Public Class frmGiftSub
             rsAns.Add(txtName.Text)
             rsAns.Add(txtDate.Text)
             rsAns.Add(txtGoods.Text)
-            rsAns.Add(CInt(txtAmount.Text))
+            Dim iAmount As Integer
+            Try
+                iAmount = CInt(txtAmount.Text)
+            Catch ex As InvalidCastException
+                MessageBox.Show("金額は数値で入力してください", "入力エラー")
+                Exit Sub
+            End Try
+            rsAns.Add(iAmount)
             rsAns.Add(IIf(txtNote.Text = "", " ", txtNote.Text))
             ' The record key goes last, after the six field values.
             rsAns.Add(strId)

@@ -173,6 +173,9 @@ Public Class DiaryGiftBudgetTests
                            loaded = String.Join("|", d.rbnKubun2.Checked, d.txtDate.Text, d.txtName.Text, d.txtGoods.Text, d.txtAmount.Text, d.btnCommit.Text)
                            d.rbtnKubun.Checked = True
                            d.txtGoods.Text = "ビール"
+                           d.txtAmount.Text = "三千円"
+                           d.btnCommit.PerformClick()
+                           d.txtAmount.Text = "3000"
                            d.btnCommit.PerformClick()
                            d.btnClose.PerformClick()
                        End Sub)

@@ -102,6 +102,7 @@ Public Class frmItemUnit
                     cn.Close()
                     bTrans = True
                 Catch ex As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" + ex.Message, "保存処理エラー")
 
                     Exit Sub
@@ -191,6 +192,8 @@ Public Class frmItemUnit
             txtCatgory.Text = ""
             txtOrder.Text = ""
         Catch ex As Exception
+            If records IsNot Nothing Then records.Close()
+            If cn IsNot Nothing Then cn.Close()
             MessageBox.Show(ex.Message, "エラー通知")
         End Try
 

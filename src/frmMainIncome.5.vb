@@ -166,6 +166,7 @@ Partial Public Class frmMainIncome
             cn.Open()
             da = New OleDbDataAdapter(mySelectQuery, cn) 'データアダプタの作成  
             da.Fill(ds, "M2")
+            cn.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cn.Close()

@@ -341,9 +341,9 @@ Public Class frmMainIncomeBath
                 prms.Add(txtYear.Text + 1 & "/01/01")
             End If
 
-            If txtC2Name.Text <> "" Then
+            If txtC2Namesub.Text <> "" Then
                 strSQL += " AND M21.c2 = ?"
-                prms.Add(CInt(txtC2.Text))
+                prms.Add(CInt(txtC2sub.Text))
             End If
             If txtC3sub.Text <> "" Then
                 strSQL += " AND M21.c3 = ?"
@@ -717,7 +717,10 @@ Public Class frmMainIncomeBath
         DataGridView1.ColumnHeadersHeight = 30
 
         ' Values are copied cell by cell by position, not by column name.
+        DataGridView1.DataSource = Nothing
+        DataGridView1.Rows.Clear()
         For intRowCnt As Integer = 0 To ds.Tables(0).Rows.Count - 1
+            DataGridView1.Rows.Add()
             For intColCnt As Integer = 0 To 12
                 DataGridView1.Rows(intRowCnt).Cells(intColCnt).Value = ds.Tables(0).Rows(intRowCnt).Item(intColCnt)
             Next
@@ -777,10 +780,9 @@ Public Class frmMainIncomeBath
         ' Param
         '----------------------
         Dim ds As DataSet = New DataSet("M2")
-        Dim dt As DataTable = DataGridView1.DataSource
         ' Column 0 holds M21.c1, which is passed to the input form as the key of the row being
         ' edited.
-        f.SetParm(dt.Rows(DataGridView1.CurrentRow.Index)(0)) ' pkey
+        f.SetParm(DataGridView1.CurrentRow.Cells(0).Value) ' pkey
 
         f.ShowDialog()
 
@@ -1182,9 +1184,9 @@ Public Class frmMainIncomeBath
             Exit Sub
         End If
         If intRowCount > 0 Then
-            ' Integer division by CONSTPAGE plus one gives the page count. For example, 60 rows
-            ' give 60 \ 25 + 1 = 3 pages.
-            iPageNumber = intRowCount \ CONSTPAGE + 1
+            ' Division by CONSTPAGE rounded up gives the page count. For example, 60 rows
+            ' give (60 + 24) \ 25 = 3 pages.
+            iPageNumber = (intRowCount + CONSTPAGE - 1) \ CONSTPAGE
         End If
 
         ' "V" shows a preview. Any other value sends the document straight to the printer.
@@ -1217,7 +1219,7 @@ Public Class frmMainIncomeBath
                     Me.PrintControl1.SetText("Bunrui", "分類項目：" & txtC2Name.Text)
                     Me.PrintControl1.SetText("ProductName", "内訳内容：" & txtC3.Text)
                     Me.PrintControl1.SetText("Account", "入金口座：" & cmbC12.Text)
-                    Me.PrintControl1.SetText("Vender", "取引先：" & txtC9.SelectedText)
+                    Me.PrintControl1.SetText("Vender", "取引先：" & txtC9.Text)
 
                     ' iReport is a field that only btnPrint_Click resets, so each PrintPage call
                     ' resumes where the previous page stopped. iCurrentPage is local, so each page
@@ -1281,14 +1283,14 @@ Public Class frmMainIncomeBath
                     '============================================
                     Me.PrintControl1.OpenFile(strReport)
                     Me.PrintControl1.SetText("PrintDay", Today.ToString.Substring(0, 10) & TimeOfDay.ToString.Substring(10))
-                    Me.PrintControl1.SetText("Title", Me.TabControl1.TabPages(0).Text)
+                    Me.PrintControl1.SetText("Title", Me.TabControl1.TabPages(1).Text)
                     Me.PrintControl1.SetText("Year", Me.txtYear.Value.ToString & "年")
                     Me.PrintControl1.SetText("FistHalf", IIf(chkFistHalf.Checked, "1～6月■", "1～6月□"))
                     Me.PrintControl1.SetText("LaterHalf", IIf(chkLaterHalf.Checked, "7～12月■", "7～12月□"))
-                    Me.PrintControl1.SetText("Bunrui", "分類項目：" & txtC2Name.Text)
-                    Me.PrintControl1.SetText("ProductName", "内訳内容：" & txtC3.Text)
-                    Me.PrintControl1.SetText("Account", "入金口座：" & cmbC12.Text)
-                    Me.PrintControl1.SetText("Vender", "取引先：" & txtC9.SelectedText)
+                    Me.PrintControl1.SetText("Bunrui", "分類項目：" & txtC2Namesub.Text)
+                    Me.PrintControl1.SetText("ProductName", "内訳内容：" & txtC3sub.Text)
+                    Me.PrintControl1.SetText("Account", "入金口座：" & cmbC12sub.Text)
+                    Me.PrintControl1.SetText("Vender", "取引先：" & txtC9sub.Text)
 
                     ' This loop mirrors the detail branch above, using DataGridView2 and the
                     ' layout that SetReportFile chose.
@@ -1398,14 +1400,14 @@ Public Class frmMainIncomeBath
         dt.Columns.Add(New DataColumn("id", Type.GetType("System.Int32"))) 'Int
         dt.Columns.Add(New DataColumn("value", Type.GetType("System.String"))) 'Str
         '-----------------------------
-        cn = New OleDbConnection(CONNSTRING)
-        cn.Open()
+        Dim cnFmt As OleDbConnection = New OleDbConnection(CONNSTRING)
+        cnFmt.Open()
         '-----------------------------
         Dim strSQL As String
         ' The account list comes from the same M3 rows (c20='40') as the cmbC12 list.
         strSQL = "SELECT c1,c2 FROM M3 where c20='40'"
         strSQL += " Order by c5"
-        cm = New OleDbCommand(strSQL, cn)
+        cm = New OleDbCommand(strSQL, cnFmt)
         dr = cm.ExecuteReader
         Do Until dr.Read = False
             alItems.Add(New ArrayListC(dr(1), dr(0)))
@@ -1414,6 +1416,7 @@ Public Class frmMainIncomeBath
             dw.Item(1) = dr.Item(1)
             dt.Rows.Add(dw)
         Loop
+        cnFmt.Close()
         ' Column 11 must be the DataGridViewComboBoxColumn from the designer, or this cast fails.
         cb = DataGridView1.Columns(11)
         cb.DataSource = dt

@@ -10,6 +10,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub callItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -17,6 +18,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -24,6 +26,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -31,6 +34,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -38,6 +42,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     ''' <summary>
@@ -55,6 +60,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
 
 
     End Sub
@@ -64,6 +70,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub GraphicalButtonCtrl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -73,6 +80,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub GraphicalButtonCtrl2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GraphicalButtonCtrl2.Click
@@ -80,6 +88,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub GraphicalButtonCtrl3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GraphicalButtonCtrl3.Click
@@ -87,6 +96,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub GraphicalButtonCtrl4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -94,6 +104,7 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 
     Private Sub GraphicalButtonCtrl5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -101,5 +112,6 @@ Public Class frmManage
         f.Location = New Point(Me.Panel1.Location.X + 1, Me.Panel1.Location.Y + 1)
         f.ShowDialog()
         f.BringToFront()
+        f.Dispose()
     End Sub
 End Class

@@ -416,6 +416,9 @@ Public Class frmMasterCatg
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "エラー通知")
+        Finally
+            If rd IsNot Nothing Then rd.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Sub
@@ -465,6 +468,7 @@ Public Class frmMasterCatg
                     iResult = True
 
                 Catch ex As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" + ex.Message, "保存処理エラー")
                     ' Processing stops at the first failing row. Rows already updated stay
                     ' written, and no success message is shown.
@@ -502,20 +506,16 @@ Public Class frmMasterCatg
 
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
-        Dim dtMain As DataTable
-        Dim row As Integer
-
         If Me.DataGridView1.CurrentRow Is Nothing Then
             Exit Sub
         End If
 
-        dtMain = DataGridView1.DataSource
-        ' The grid row index is used directly on the DataTable. This holds only while the grid
-        ' shows the rows in table order.
-        row = DataGridView1.CurrentRow.Index
+        ' The values are read from the row bound to the current grid row, so the grid's sort
+        ' order does not matter.
+        Dim drv As DataRowView = CType(DataGridView1.CurrentRow.DataBoundItem, DataRowView)
 
-        iItemNo = CStr(dtMain.Rows(row).Item(0))
-        strName = CStr(dtMain.Rows(row).Item(1))
+        iItemNo = CStr(drv.Item(0))
+        strName = CStr(drv.Item(1))
         Me.Close()
 
     End Sub

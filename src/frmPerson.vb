@@ -232,11 +232,11 @@ Public Class frmPerson
 
             Dim iAge As Integer = 0
             ' Year is taken from characters 1-4 and month from 6-7, so this needs a yyyy/MM/dd
-            ' short date. Only the month is compared: born 1980/09/15, today in May 2024 gives 44
+            ' short date. Month and day are compared: born 1980/09/15, today in May 2024 gives 44
             ' - 1 = 43.
             iAge = Today.Year - Mid(dtpBirthDate.Text, 1, 4)
 
-            If Today.Month < Mid(dtpBirthDate.Text, 6, 2) Then
+            If Today.Month < Mid(dtpBirthDate.Text, 6, 2) Or (Today.Month = Mid(dtpBirthDate.Text, 6, 2) And Today.Day < Mid(dtpBirthDate.Text, 9, 2)) Then
                 iAge = iAge - 1
             End If
 
@@ -282,7 +282,7 @@ Public Class frmPerson
                         ' typed in the grid.
                         age = CInt(Today.Year - Mid(CStr(MyTable.Rows(i)(3)), 1, 4))
 
-                        If Today.Month < Mid(CStr(MyTable.Rows(i)(3)), 6, 2) Then
+                        If Today.Month < Mid(CStr(MyTable.Rows(i)(3)), 6, 2) Or (Today.Month = Mid(CStr(MyTable.Rows(i)(3)), 6, 2) And Today.Day < Mid(CStr(MyTable.Rows(i)(3)), 9, 2)) Then
                             age = age - 1
                         End If
                         MyTable.Rows(i)(4) = age
@@ -313,6 +313,7 @@ Public Class frmPerson
                     Me.cn.Close()
                     BoolCheck = True
                 Catch ex As Exception
+                    Me.cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & ex.Message, "保存処理エラー")
                     ' On an error the loop stops; rows already updated stay written and later rows
                     ' are not sent.

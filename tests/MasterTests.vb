@@ -129,11 +129,13 @@ Public Class MasterTests
                         f.rdbEdit.Checked = True
                         Assert.True(f.btnCommit.Visible)
                         EditCell(f.DataGridView1, 0, 1, "山田華子")
-                        EditCell(f.DataGridView1, 0, 3, "1990/12/31")
+                        ' A birthday later in this month is not reached yet.
+                        Dim birthday As New Date(1990, Today.Month, Date.DaysInMonth(1990, Today.Month))
+                        EditCell(f.DataGridView1, 0, 3, birthday.ToString("yyyy/MM/dd"))
                         f.btnCommit.PerformClick()
                         f.rdbNew.Checked = True
                         Assert.Equal({"山田華子"}, Column(f.DataGridView1, 1))
-                        Assert.Equal({CStr(Today.Year - 1990 - If(Today.Month < 12, 1, 0))}, Column(f.DataGridView1, 4))
+                        Assert.Equal({CStr(Today.Year - 1990 - If(Today.Day < birthday.Day, 1, 0))}, Column(f.DataGridView1, 4))
                         Assert.Equal({Saved}, Seen)
                     End Sub)
             End Sub)

@@ -67,11 +67,11 @@ Partial Public Class frmPlanInput
             MessageBox.Show("月を入力してください", "入力不足")
             Return False
         End If
-        If txtC5.Text = "" Then
+        If Not IsNumeric(txtC5.Text) Then
             MessageBox.Show("収入予算を入力してください", "入力不足")
             Return False
         End If
-        If txtC7.Text = "" Then
+        If Not IsNumeric(txtC7.Text) Then
             MessageBox.Show("支出予算を入力してください", "入力不足")
             Return False
         End If
@@ -111,13 +111,13 @@ Partial Public Class frmPlanInput
     ''' minus 250000 gives 50000.
     ''' </summary>
     Private Sub txtC4_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtC7.Leave, txtC5.Leave
-        If txtC5.Text <> "" And txtC7.Text <> "" Then
+        If IsNumeric(txtC5.Text) And IsNumeric(txtC7.Text) Then
             txtC9.Text = CLng(txtC5.Text) - CLng(txtC7.Text)
         End If
-        If txtC5.Text <> "" Then
+        If IsNumeric(txtC5.Text) Then
             txtC5.Text = Format(CLng(txtC5.Text), "c")
         End If
-        If txtC7.Text <> "" Then
+        If IsNumeric(txtC7.Text) Then
             txtC7.Text = Format(CLng(txtC7.Text), "c")
         End If
         If txtC9.Text <> "" Then
@@ -227,7 +227,7 @@ Partial Public Class frmPlanInput
             strDay = CDate(prmDay).Day
             strMonth = IIf(Len(strMonth) < 2, "0" & strMonth, strMonth)
             strDay = IIf(Len(strDay) < 2, "0" & strDay, strDay)
-            strRet = Today.Year & "/" & strMonth & "/" & strDay
+            strRet = strYear & "/" & strMonth & "/" & strDay
             Return strRet
         Catch ex As Exception
             strMonth = Today.Month

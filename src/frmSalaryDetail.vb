@@ -119,6 +119,7 @@ Public Class frmSalaryDetail
                     blaModify = True
 
                 Catch ex As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & ex.Message, "保存処理エラー")
                     ' Rows updated before the failure stay saved, and later rows are not
                     ' attempted.
@@ -214,6 +215,7 @@ Public Class frmSalaryDetail
             Me.txtOrder.Text = ""
 
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             MessageBox.Show(ex.Message, "エラー通知")
         End Try
 

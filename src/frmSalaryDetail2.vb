@@ -105,6 +105,7 @@ Public Class frmSalaryDetail2
                     cn.Close()
                     blnflg = True
                 Catch ex As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & ex.Message, "保存処理エラー")
                     Exit Sub
                 End Try
@@ -142,7 +143,7 @@ Public Class frmSalaryDetail2
         Dim iCount As Integer
         Dim strSQL As String
         Dim cmd As OleDbCommand
-        Dim rdr As OleDbDataReader
+        Dim rdr As OleDbDataReader = Nothing
 
         If Me.txtCatgory.Text = "" Then
             MessageBox.Show("登録項目を入力してください", "登録不可")
@@ -186,6 +187,8 @@ Public Class frmSalaryDetail2
             Me.txtCatgory.Text = ""
             Me.txtOrder.Text = ""
         Catch ex As Exception
+            If rdr IsNot Nothing Then rdr.Close()
+            If cn IsNot Nothing Then cn.Close()
             MessageBox.Show(ex.Message, "エラー通知")
         End Try
 

@@ -75,9 +75,11 @@ Public Class frmVender
         retStr &= " Order by disporder"
 
         da = New OleDbDataAdapter(retStr, cn)
-        da.Fill(dsCA, "M4")
-
-        cn.Close()
+        Try
+            da.Fill(dsCA, "M4")
+        Finally
+            cn.Close()
+        End Try
 
         DataGridView1.DataSource = dsCA.Tables("M4")
 
@@ -237,6 +239,7 @@ Public Class frmVender
                     res = True
 
                 Catch e1 As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & e1.Message, "保存処理エラー")
                     Exit Sub
                 End Try

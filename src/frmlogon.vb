@@ -68,6 +68,7 @@ Public Class frmLogon
                                 exidCode = process.ExitCode
                             End If
                             objLog.OutLog("MDAC End", False)
+                            process.Dispose()
                         End If
                     End If
                 Case Else

@@ -163,13 +163,18 @@ Public Class ComDataProc
             dr = cmd.ExecuteReader()
             'データがあるかゴチェック
             If dr.Read Then
+                dr.Close()
+                cn.Close()
                 Return True
             End If
+            dr.Close()
+            cn.Close()
             Return False
         Catch ex As Exception
             cn.Close()
             MessageBox.Show(ex.Message, "エラー通知")
-            Return False
+            ' An error here returns True, so PlanInsert does not go on to insert.
+            Return True
         End Try
     End Function
     Public Function GetPlanList(ByVal strPlanYear As String, ByVal strPlanMonth As String) As ArrayList

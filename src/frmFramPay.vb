@@ -1171,7 +1171,7 @@ Public Class frmFramPay
         End If
 
         If Count = 0 Then Exit Sub
-        If Count > 0 Then iPageNumber = (Count \ CONSTPAGE + 1)
+        If Count > 0 Then iPageNumber = (Count + CONSTPAGE - 1) \ CONSTPAGE
         If strKubun = "V" Then
             PrintPreviewDialog1.Document = PrintDocument1
             PrintPreviewDialog1.ShowDialog()

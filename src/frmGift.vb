@@ -187,6 +187,7 @@ Public Class frmGift
                     cn.Close()
                     updSucccess = True
                 Catch ex As Exception
+                    cn.Close()
                     MessageBox.Show("保存できませんした。エラー発生:" & ex.Message, "保存処理エラー")
                     Exit Sub
                 End Try
@@ -290,9 +291,8 @@ Public Class frmGift
         End If
 
         If iPrintRowCount > 0 Then
-            ' This uses integer division plus one extra page. For example, 30 rows gives 30 \ 25 +
-            ' 1 = 2 pages.
-            iPageNumber = iPrintRowCount \ CONSTPAGE + 1
+            ' Division rounded up: 30 rows give 2 pages, and so do 50.
+            iPageNumber = (iPrintRowCount + CONSTPAGE - 1) \ CONSTPAGE
         End If
 
         ' "V" shows a preview. Any other value, including none set, sends the document straight to

@@ -760,6 +760,7 @@ Partial Public Class MainWindow
         If Not My.Settings.bLogin Then
             Dim fm As New frmOnlineImport
             fm.ShowDialog()
+            fm.Dispose()
         End If
         ' strMenu is set whether or not the login succeeded.
         strMenu = "frmOnlineImport"
@@ -811,6 +812,7 @@ Partial Public Class MainWindow
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         Dim fm As New frmVersion
         fm.ShowDialog()
+        fm.Dispose()
     End Sub
 
     Private Sub 検索ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 検索ToolStripMenuItem.Click
@@ -835,6 +837,7 @@ Partial Public Class MainWindow
         strMenu = "NetSupperIto"
         Dim fm As New NetSupperIto
         fm.ShowDialog()
+        fm.Dispose()
         Application.DoEvents()
         frm.Close()
         frm = frmFramPayImport

@@ -521,13 +521,11 @@ Public Class frmMasterCatg
     End Sub
 
     Private Sub DataGridView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDoubleClick
-        Dim dtMain As DataTable
         Dim row As Integer
 
         ' A double-click with no current row still closes the dialog, leaving iItemNo and strName
         ' unchanged.
         If strMode = "Select" Then
-            dtMain = DataGridView1.DataSource
             If DataGridView1.CurrentRow Is Nothing Then
                 row = -1
             Else
@@ -535,8 +533,9 @@ Public Class frmMasterCatg
             End If
             If row < 0 Then
             Else
-                iItemNo = CStr(dtMain.Rows(row).Item(0))
-                strName = CStr(dtMain.Rows(row).Item(1))
+                Dim drv As DataRowView = CType(DataGridView1.CurrentRow.DataBoundItem, DataRowView)
+                iItemNo = CStr(drv.Item(0))
+                strName = CStr(drv.Item(1))
             End If
             Me.Close()
 

@@ -925,7 +925,7 @@ Public Class ComDataProc
             End If
             cmd.Transaction = cn.BeginTransaction
             cmd.ExecuteNonQuery()
-            If Module1.strMenu <> "NetSupperIto" Then
+            If ImportMenu.strMenu <> "NetSupperIto" Then
                 If Not DelWebDate(CInt(parmAry(12))) Then
                     cmd.Transaction.Rollback()
                     Return "webデータ同期できません"

@@ -570,7 +570,7 @@ Public Class frmFramPayImport
             Dim cvsTableTb As New DataTable
 
             Dim arrData As New ArrayList
-            If Module1.strMenu = "NetSupperIto" Then
+            If ImportMenu.strMenu = "NetSupperIto" Then
             Else
                 'オンライン
                 Dim stream As System.IO.FileStream

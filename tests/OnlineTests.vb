@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports HouseKeepAccountBook2008
 
 ''' <summary>
-''' The online jobs (issue 8, and issue 7's online dialogs) against the stand-in online service,
+''' The online jobs (import, login, master and user sync, charge) against the stand-in online service,
 ''' started for each test with one account a@x.jp / secret.
 ''' </summary>
 Public Class OnlineTests

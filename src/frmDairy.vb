@@ -31,11 +31,7 @@ Public Class frmDairy
     Private Sub txtDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDelete.Click
         ' With the path cleared, the next save stores the single-space "no photo" marker.
         txtImg.Text = ""
-        If PictureBox2.Image IsNot Nothing Then
-            ' Disposing frees the image, which Image.FromFile keeps open until disposed.
-            PictureBox2.Image.Dispose()
-        End If
-        PictureBox2.Image = Nothing
+        ClearImage()
     End Sub
 
     ''' <summary>
@@ -155,6 +151,7 @@ Public Class frmDairy
 
     Private Sub ClearImage()
         If PictureBox2.Image IsNot Nothing Then
+            ' Disposing frees the image, which Image.FromFile keeps open until disposed.
             PictureBox2.Image.Dispose()
         End If
         PictureBox2.Image = Nothing

@@ -226,14 +226,11 @@ Public Class frmGiftSub
             rsAns.Add(txtName.Text)
             rsAns.Add(txtDate.Text)
             rsAns.Add(txtGoods.Text)
-            Dim iAmount As Integer
-            Try
-                iAmount = CInt(txtAmount.Text)
-            Catch ex As InvalidCastException
+            If Not IsNumeric(txtAmount.Text) Then
                 MessageBox.Show("金額は数値で入力してください", "入力エラー")
                 Exit Sub
-            End Try
-            rsAns.Add(iAmount)
+            End If
+            rsAns.Add(CInt(txtAmount.Text))
             rsAns.Add(IIf(txtNote.Text = "", " ", txtNote.Text))
             ' The record key goes last, after the six field values.
             rsAns.Add(strId)

@@ -675,6 +675,19 @@ PageEnd:
         End If
     End Sub
 
+    ' The salary tab's halves keep the same rule.
+    Private Sub chkLaterHalf2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLaterHalf2.CheckedChanged
+        If chkLaterHalf2.Checked = False And chkFistHalf2.Checked = False Then
+            chkFistHalf2.Checked = True
+        End If
+    End Sub
+
+    Private Sub chkFistHalf2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFistHalf2.CheckedChanged
+        If chkLaterHalf2.Checked = False And chkFistHalf2.Checked = False Then
+            chkLaterHalf2.Checked = True
+        End If
+    End Sub
+
     Private Sub DataGridView1_UserDeletingRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridView1.UserDeletingRow
         ' Yes deletes the row from the database before the grid removes it. No cancels both.
         If MessageBox.Show("本当に削除しますか？", "行の削除", MessageBoxButtons.YesNo) = _
@@ -683,8 +696,8 @@ PageEnd:
             e.Cancel = True
         Else
             Dim cmbD As ComDataProc = New ComDataProc
-            ' Cell 0 of the current row must hold the income id. CInt throws if the cell is empty.
-            cmbD.DelIncome(CInt(DataGridView1.CurrentRow.Cells(0).Value))
+            ' Cell 0 of the row being deleted must hold the income id. CInt throws if the cell is empty.
+            cmbD.DelIncome(CInt(e.Row.Cells(0).Value))
         End If
     End Sub
 

@@ -237,6 +237,13 @@ Public Class IncomeTests
                 page.Button5.PerformClick()
                 Assert.Equal(0, page.DataGridView3.Rows.Count)
                 Assert.Equal({"支給項目合計=0", "控除項目合計=0", "手取額合計=0"}, MonthColumn(page.DataGridView5))
+
+                ' Clearing both halves keeps the first one, as on the list tab.
+                page.chkFistHalf2.Checked = False
+                page.chkLaterHalf2.Checked = False
+                page.Button5.PerformClick()
+                Assert.True(page.chkFistHalf2.Checked)
+                Assert.Equal(9, page.DataGridView5.Columns.Count)
             End Sub)
     End Sub
 

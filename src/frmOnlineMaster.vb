@@ -42,7 +42,7 @@ Public Class frmOnlineMaster
         DataGridView1.ColumnHeadersHeight = 30
         DataGridView1.ReadOnly = True
 
-        For i As Integer = 0 To 11
+        For i As Integer = 0 To 12
             DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
     End Sub

@@ -25,7 +25,7 @@ Public Class frmOnlineUser
         Me.DataGridView1.RowHeadersWidth = 20
         Me.DataGridView1.ColumnHeadersHeight = 30
         Me.DataGridView1.ReadOnly = True
-        For i = 0 To 3
+        For i = 0 To 5
             Me.DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
     End Sub

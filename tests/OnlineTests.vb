@@ -101,6 +101,12 @@ Public Class OnlineTests
         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
     End Sub
 
+    ''' <summary>A click on a column's header, which sorts the grid by it when the column is sortable.</summary>
+    Private Shared Sub ClickHeader(ByVal grid As DataGridView, ByVal column As Integer)
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid,
+            {New DataGridViewCellMouseEventArgs(column, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+    End Sub
+
     ''' <summary>The visible cells of the import page's rows, as "header=value" joined by "|".</summary>
     Private Shared Function Shown(ByVal grid As DataGridView) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(
@@ -367,9 +373,12 @@ Public Class OnlineTests
                 Dim main As MainWindow = Start()
                 Dim food As Integer = AddCode("食費", "1")
                 Dim shop As Integer = AddPerson("V", "スーパーA")
+                Db("UPDATE T_ITEM SET COLMN6 = '◎' WHERE KUBUN = 'V'")
                 Dim edited As String = Nothing
                 Dim shown As String = Nothing
                 OnlineMaster(main, Sub(m)
+                                       ' The sync column does not sort: each row stays the kind its place stands for.
+                                       ClickHeader(m.DataGridView1, 12)
                                        m.DataGridView1.CurrentCell = m.DataGridView1.Rows(0).Cells(4)
                                        AnswerCategory("食費")
                                        m.btnEdit.PerformClick()
@@ -386,7 +395,7 @@ Public Class OnlineTests
                                        m.btnDel.PerformClick()
                                    End Sub)
                 Assert.Equal({"製品登録", "オンライン基本マスターの設定", "項目マスター", "取引先選択"}, Seen)
-                Assert.Equal("0," & food & ",0,0,0,X|" & shop & ",0,0,0,0,X", edited)
+                Assert.Equal("0," & food & ",0,0,0,X|" & shop & ",0,0,0,0,◎", edited)
                 Assert.Equal("食費,スーパーA", shown)
                 Assert.Equal("0,0,0,0,0,X", Slots("B"))
             End Sub)
@@ -517,6 +526,7 @@ Public Class OnlineTests
                                          Pick(u.DataGridView1, "花子")
                                          AnswerPassword("pw5678")
                                          u.btnEdit.PerformClick()
+                                         ClickHeader(u.DataGridView1, 5)
                                          Pick(u.DataGridView1, "花子")
                                          AnswerMessage(DialogResult.OK)
                                          u.btnOnlineUP.PerformClick()

@@ -70,10 +70,10 @@ Public Class frmGift
         cn = New OleDbConnection(CONNSTRING)
         cn.Open()
         strSQL = "SELECT id,kubun,senddate,name,goods,amount,mem FROM GIFT where "
-        strSQL = strSQL & " senddate >=  " & CDate(nupYear.Value & "/01/01")
+        strSQL = strSQL & " senddate >= ?"
         ' The year range is half-open: for 2024 this reads senddate >= 2024/01/01 and <
         ' 2025/01/01. The + runs before &, so Value + 1 gives 2025 before the text is joined.
-        strSQL = strSQL & " and senddate <  " & CDate(nupYear.Value + 1 & "/01/01")
+        strSQL = strSQL & " and senddate < ?"
         ' With both boxes checked, or with neither checked, no kubun condition is added and every
         ' type is listed.
         If chkGift.Checked And chkRecive.Checked = True Then
@@ -93,8 +93,10 @@ Public Class frmGift
         ' This sorts by the third selected column, senddate.
         strSQL = strSQL & " order by 3 "
         da = New OleDbDataAdapter(strSQL, cn)
-        ' OLE DB ignores parameter names and fills the ? markers by position, so the goods value
-        ' must be added before the name value, in the same order the markers were appended above.
+        ' OLE DB ignores parameter names and fills the ? markers by position, so the year bounds,
+        ' the goods value and the name value are added in the order the markers were appended above.
+        da.SelectCommand.Parameters.AddWithValue("@from", nupYear.Value & "/01/01")
+        da.SelectCommand.Parameters.AddWithValue("@to", nupYear.Value + 1 & "/01/01")
         If txtQgoods.Text <> "" Then
             ' The trailing % makes this a prefix match, so "ab" finds "abc" but not "cab".
             da.SelectCommand.Parameters.AddWithValue("@goods", txtQgoods.Text & "%")
@@ -213,8 +215,8 @@ Public Class frmGift
             ' its earlier value.
             If chkGift.Checked Then
                 strSQL = " SELECT sum(amount) FROM GIFT where "
-                strSQL = strSQL & " senddate >=  " & CDate(nupYear.Value & "/01/01")
-                strSQL = strSQL & " and senddate <  " & CDate(nupYear.Value + 1 & "/01/01")
+                strSQL = strSQL & " senddate >= ?"
+                strSQL = strSQL & " and senddate < ?"
 
                 strSQL = strSQL & " and kubun = '贈り物'"
                 cn = New OleDbConnection(CONNSTRING)
@@ -222,6 +224,8 @@ Public Class frmGift
 
 
                 Dim cmd As New OleDbCommand(strSQL, cn)
+                cmd.Parameters.AddWithValue("@from", nupYear.Value & "/01/01")
+                cmd.Parameters.AddWithValue("@to", nupYear.Value + 1 & "/01/01")
                 Dim reader As OleDbDataReader
                 Dim iiTotal As Integer
                 reader = cmd.ExecuteReader()
@@ -238,8 +242,8 @@ Public Class frmGift
             End If
             If chkRecive.Checked Then
                 strSQL = " SELECT sum(amount) FROM GIFT where "
-                strSQL = strSQL & " senddate >=  " & CDate(nupYear.Value & "/01/01")
-                strSQL = strSQL & " and senddate <  " & CDate(nupYear.Value + 1 & "/01/01")
+                strSQL = strSQL & " senddate >= ?"
+                strSQL = strSQL & " and senddate < ?"
 
                 strSQL = strSQL & " and kubun = '頂き物'"
 
@@ -248,6 +252,8 @@ Public Class frmGift
 
 
                 Dim cmd As New OleDbCommand(strSQL, cn)
+                cmd.Parameters.AddWithValue("@from", nupYear.Value & "/01/01")
+                cmd.Parameters.AddWithValue("@to", nupYear.Value + 1 & "/01/01")
                 Dim reader As OleDbDataReader
                 Dim iiTotal As Integer
                 reader = cmd.ExecuteReader()
@@ -417,7 +423,7 @@ Public Class frmGift
 
         Dim comDbPro As New ComDataProc
         ' The record is deleted from the database by id before the grid removes the row.
-        comDbPro.DelGift(DataGridView1.CurrentRow.Cells(0).Value)
+        comDbPro.DelGift(e.Row.Cells(0).Value)
 
     End Sub
 

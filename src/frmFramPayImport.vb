@@ -188,7 +188,7 @@ Public Class frmFramPayImport
 
         Me.Controls.Add(frmProduct)
 
-        frmProduct.Location = New Point(Me.Location.X + Me.Width - frmProduct.Width - 100, Me.Location.Y + Me.Height - frmProduct.Height - 80)
+        frmProduct.Location = New Point(Me.Width - frmProduct.Width - 100, Me.Height - frmProduct.Height - 80)
 
         frmProduct.ControlBox = False
         frmProduct.Text = ""
@@ -218,7 +218,7 @@ Public Class frmFramPayImport
 
         Me.Controls.Add(frmProduct)
 
-        frmProduct.Location = New Point(Me.Location.X + Me.Width - frmProduct.Width - 100, Me.Location.Y + Me.Height - frmProduct.Height - 80)
+        frmProduct.Location = New Point(Me.Width - frmProduct.Width - 100, Me.Height - frmProduct.Height - 80)
 
         frmProduct.ControlBox = False
         frmProduct.Text = ""
@@ -806,7 +806,7 @@ Public Class frmFramPayImport
         Dim expectRes As Byte()
         Dim actualRes As Byte()
         Try
-            Dim t As String = "http://www.sample-host.example/w/ws/listDel.php"
+            Dim t As String = My.Settings.OnlineServiceUrl & "listDel.php"
 
             ' 送信に使用するオブジェクトの作成
             Dim w As New System.Net.WebClient

@@ -94,7 +94,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://www.sample-host.example/w/ws/")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.sample-host.example/w/ws/")> _
         Public ReadOnly Property OnlineServiceUrl() As String
             Get
                 Return CType(Me("OnlineServiceUrl"), String)

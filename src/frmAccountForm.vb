@@ -457,7 +457,7 @@ Public Class frmAccountForm
             ' A Form must have TopLevel set to False before it can be added to Controls.
             Form.TopLevel = False
             Me.Controls.Add(Form)
-            Form.Location = New Point(Me.Location.X + Me.Width - Form.Width - 100, Me.Location.Y + Me.Height - Form.Height - 80)
+            Form.Location = New Point(Me.Width - Form.Width - 100, Me.Height - Form.Height - 80)
 
             Form.ControlBox = False
             Form.Text = ""
@@ -481,8 +481,8 @@ Public Class frmAccountForm
     End Sub
 
     ''' <summary>
-    ''' Returns yyyy/mm/dd with two-digit month and day. The year is always the current year,
-    ''' whatever year prmDay holds. Text that cannot be parsed shows a message and returns "".
+    ''' Returns yyyy/mm/dd with two-digit month and day, in the year prmDay holds. Text that
+    ''' cannot be parsed shows a message and returns "".
     ''' </summary>
     Public Function convDate(ByVal prmDay As String) As String
         Dim chkDate As String
@@ -502,7 +502,7 @@ Public Class frmAccountForm
             'チェクをする
 
             Dim tempchkDate(4) As String
-            tempchkDate(0) = Today.Year
+            tempchkDate(0) = assignYear
             tempchkDate(1) = "/"
             tempchkDate(2) = tempMonth
             tempchkDate(3) = "/"
@@ -589,7 +589,7 @@ Public Class frmAccountForm
         ' The last row is the total row and has no month of its own.
         If iRow = DataGridView3.Rows.GetLastRow(DataGridViewElementStates.Visible) Then Exit Sub
         frmPI.SetMode("Edit")
-        frmPI.SetParm(strPlanYear, CInt(CStr(DataGridView3.Rows(iRow).Cells(1).Value).Trim("月"c)))
+        frmPI.SetParm(strPlanYear, CInt(CStr(DataGridView3.Rows(iRow).Cells(0).Value).Trim("月"c)))
 
         frmPI.ShowDialog()
     End Sub
@@ -597,7 +597,7 @@ Public Class frmAccountForm
     ''' <summary>
     ''' Writes DataGridView3 as Shift_JIS text (code page 932). The header line ends with CRLF.
     ''' Every later row is preceded by a CRLF, so the file has no trailing newline, and each line
-    ''' ends with a comma.
+    ''' ends with a comma. Values are quoted, as the amounts are currency text with commas.
     ''' </summary>
     Public Sub btnCsv_Click(sender As System.Object, e As System.EventArgs) Handles btnCsv.Click
         Dim strhn As String
@@ -648,7 +648,7 @@ Public Class frmAccountForm
                 For iCol = 0 To DataGridView3.ColumnCount - 1
                     If DataGridView3.Columns(iCol).Visible = True Then
 
-                        strhn = strhn & DataGridView3.Rows(iRow).Cells(iCol).Value & ","
+                        strhn = strhn & """" & DataGridView3.Rows(iRow).Cells(iCol).Value & ""","
                     End If
                 Next
 

@@ -602,7 +602,7 @@ Public Class frmCharge
             ' frmMainInput then shows inside this screen.
             frm2.TopLevel = False
             Me.Controls.Add(frm2)
-            frm2.Location = New Point(Me.Location.X + Me.Width - frm2.Width - 100, Me.Location.Y + Me.Height - frm2.Height - 80)
+            frm2.Location = New Point(Me.Width - frm2.Width - 100, Me.Height - frm2.Height - 80)
 
             frm2.ControlBox = False
             frm2.Text = ""
@@ -641,9 +641,8 @@ Public Class frmCharge
         Call SetDate()
     End Sub
     ''' <summary>
-    ''' Returns the date as "yyyy/MM/dd" with the current year in place of the entered one, e.g.
-    ''' "2019/3/5" entered in 2024 gives "2024/03/05". Unparseable input shows a format hint and
-    ''' returns "".
+    ''' Returns the date as "yyyy/MM/dd", e.g. "2019/3/5" gives "2019/03/05". Unparseable input
+    ''' shows a format hint and returns "".
     ''' </summary>
     Function convDate(ByVal prmDay As String) As String
         Dim strdate As String
@@ -659,7 +658,7 @@ Public Class frmCharge
 
             month = IIf(Len(month) < 2, "0" & month, month)
             day = IIf(Len(day) < 2, "0" & day, day)
-            datesub = Today.Year & "/" & month & "/" & day
+            datesub = year & "/" & month & "/" & day
             strdate = datesub
 
         Catch excp As Exception

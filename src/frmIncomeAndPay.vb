@@ -204,6 +204,8 @@ Public Class frmIncomeAndPay
 
                 notes += 1
             Loop
+            reader.Close()
+            cn.Close()
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -473,6 +475,8 @@ Public Class frmIncomeAndPay
 
                 notes += 1
             Loop
+            reader.Close()
+            cn.Close()
 
             GetDatePayment = SortedPayMentRecordList
 
@@ -528,6 +532,8 @@ Public Class frmIncomeAndPay
 
                 notes += 1
             Loop
+            reader.Close()
+            cn.Close()
             GetDateIncome = SortedIncomeRecordList
 
         Catch ex As Exception
@@ -553,7 +559,7 @@ Public Class frmIncomeAndPay
 
             ' It is placed near the lower right of this form, 100 pixels in from the right and 80
             ' up from the bottom.
-            items.Location = New Point(Me.Location.X + Me.Width - items.Width - 100, Me.Location.Y + Me.Height - items.Height - 80)
+            items.Location = New Point(Me.Width - items.Width - 100, Me.Height - items.Height - 80)
             items.ControlBox = False
             items.Text = ""
 
@@ -600,7 +606,7 @@ Public Class frmIncomeAndPay
             ms = IIf(Len(mm) < 2, "0" & mm, mm)
             dd = IIf(Len(dd) < 2, "0" & dd, dd)
 
-            dat = CStr(Today.Year) & "/" & ms & "/" & dd
+            dat = yy & "/" & ms & "/" & dd
             Return dat
         Catch ex As Exception
             ms = Today.Month

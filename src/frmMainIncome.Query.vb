@@ -734,7 +734,7 @@ Partial Public Class frmMainIncome
       sMonth = IIf(Len(sMonth) < 2, "0" & sMonth, sMonth)
       sDay = IIf(Len(sDay) < 2, "0" & sDay, sDay)
 
-      dtTemp = CStr(Today.Year) & "/" & sMonth & "/" & sDay
+      dtTemp = sYear & "/" & sMonth & "/" & sDay
       Return dtTemp
 
     Catch ex As Exception

@@ -761,7 +761,7 @@ Public Class frmMainIncomeBath
             f.SetKubun("Income")
             f.TopLevel = False
             Me.Controls.Add(f)
-            f.Location = New System.Drawing.Point(Me.Location.X + Me.Width - f.Width - 100, Me.Location.Y + Me.Height - f.Height - 80) 'AddAction
+            f.Location = New System.Drawing.Point(Me.Width - f.Width - 100, Me.Height - f.Height - 80) 'AddAction
             f.ControlBox = False
             f.Text = ""
             f.Show()
@@ -821,8 +821,8 @@ Public Class frmMainIncomeBath
 
 
     ''' <summary>
-    ''' Returns the date as yyyy/MM/dd. The year is always the current year, whatever year was
-    ''' typed. On unparsable input it shows a message and returns "".
+    ''' Returns the date as yyyy/MM/dd, in the year that was typed. On unparsable input it shows a
+    ''' message and returns "".
     ''' </summary>
     Function convDate(ByVal prmDay As String) As String
         Try
@@ -836,7 +836,7 @@ Public Class frmMainIncomeBath
             ' Pads to two digits, so 3 becomes "03".
             intMonth = IIf(Len(intMonth) < 2, "0" & intMonth, intMonth)
             intDay = IIf(Len(intDay) < 2, "0" & intDay, intDay)
-            strResult = Today.Year & "/" & intMonth & "/" & intDay
+            strResult = intYear & "/" & intMonth & "/" & intDay
             Return strResult
         Catch ex As Exception
             '不正な値の場合、エラーメッセージを表示します

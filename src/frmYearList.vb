@@ -928,8 +928,8 @@ Public Class frmYearList
             ' Controls collection; otherwise Add throws.
             frm.TopLevel = False
             Me.Controls.Add(frm)
-            frm.Location = New Point(Me.Location.X + Me.Width - frm.Width - 100, _
-                                     Me.Location.Y + Me.Height - frm.Height - 80)
+            frm.Location = New Point(Me.Width - frm.Width - 100, _
+                                     Me.Height - frm.Height - 80)
             frm.ControlBox = False
             frm.Text = ""
             frm.Show()
@@ -951,8 +951,8 @@ Public Class frmYearList
             frm.TopLevel = False
             ' TopLevel must be False before this Add, as in btnInput_Click.
             Me.Controls.Add(frm)
-            frm.Location = New Point(Me.Location.X + Me.Width - frm.Width - 100, _
-                                     Me.Location.Y + Me.Height - frm.Height - 80)
+            frm.Location = New Point(Me.Width - frm.Width - 100, _
+                                     Me.Height - frm.Height - 80)
             frm.ControlBox = False
             frm.Text = ""
             frm.Show()
@@ -1014,7 +1014,7 @@ Public Class frmYearList
 
             intTodayMonthString = CStr(IIf(Len(intTodayMonthString) < 2, "0" & intTodayMonthString, intTodayMonthString))
             dd = CStr(IIf(Len(dd) < 2, "0" & dd, dd))
-            yymmdd = CStr(Today.Year) & "/" & intTodayMonthString & "/" & dd
+            yymmdd = yyyy & "/" & intTodayMonthString & "/" & dd
             Return yymmdd
         Catch ex As Exception
             intTodayMonthString = CStr(Today.Month)

@@ -662,11 +662,12 @@ Public Class frmAccountForm
 
     ''' <summary>
     ''' Runs on a double click. The grid row index is used directly as the DataTable row index,
-    ''' which holds only because every column is NotSortable.
+    ''' which holds only because every column is NotSortable. The last row is the total row, which
+    ''' stands for no account.
     ''' </summary>
     Private Sub DataGridView1_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDoubleClick
         Dim resultList As New ArrayList
-        If DataGridView1.CurrentCell IsNot Nothing Then
+        If DataGridView1.CurrentCell IsNot Nothing AndAlso DataGridView1.CurrentRow.Index < DataGridView1.Rows.Count - 1 Then
             Dim dt As DataTable = CType(DataGridView1.DataSource, DataTable)
             lblAccount.Text = DataGridView1.Rows(DataGridView1.CurrentRow.Index).Cells(1).Value
             SelectAccountDtl(dt.Rows(DataGridView1.CurrentRow.Index).Item(0))

@@ -691,42 +691,44 @@ Public Class frmFramPayImport
         CvsTable = DataGridView1.DataSource
         While Not (i >= DataGridView1.Rows.Count)
             If DataGridView1.Rows(i).Cells(0).Value = True Then
+                ' The grid may be sorted, so the row is reached through the grid row's data.
+                Dim row As DataRow = CType(DataGridView1.Rows(i).DataBoundItem, DataRowView).Row
                 'Datagrid更新（分類項目）
                 If Not (txtC2Name.Text = "") Then
-                    CvsTable.Rows(i).Item(0) = txtC2Name.Text
-                    CvsTable.Rows(i).Item(1) = txtC2.Text
+                    row.Item(0) = txtC2Name.Text
+                    row.Item(1) = txtC2.Text
                 End If
                 'Datagrid更新（内訳内容）
                 If Not (txtC3.Text = "") Then
-                    CvsTable.Rows(i).Item(2) = txtC3.Text
+                    row.Item(2) = txtC3.Text
                 End If
 
                 'Datagrid更新（内訳項目単位）
                 If Not (cmbUnit.Text = "") Then
-                    CvsTable.Rows(i).Item(5) = cmbUnit.Text
-                    CvsTable.Rows(i).Item(6) = cmbUnit.SelectedValue
+                    row.Item(5) = cmbUnit.Text
+                    row.Item(6) = cmbUnit.SelectedValue
                 End If
 
                 'Datagrid更新（購入日）
-                If Not (txtDate.Text = "") Then CvsTable.Rows(i).Item(8) = txtDate.Text
+                If Not (txtDate.Text = "") Then row.Item(8) = txtDate.Text
                 'Datagrid更新（利用者）
                 If Not (cmbPerson.Text = "") Then
-                    CvsTable.Rows(i).Item(9) = cmbPerson.Text
-                    CvsTable.Rows(i).Item(10) = cmbPerson.SelectedValue
+                    row.Item(9) = cmbPerson.Text
+                    row.Item(10) = cmbPerson.SelectedValue
                 End If
                 'Datagrid更新（購入先）
                 If Not (txtC9.Text = "") Then
-                    CvsTable.Rows(i).Item(11) = txtC9.Text
-                    CvsTable.Rows(i).Item(12) = txtC9.SelectedValue
+                    row.Item(11) = txtC9.Text
+                    row.Item(12) = txtC9.SelectedValue
                 End If
 
                 'Datagrid更新（支払口座）
                 If Not (cmbC12.Text = "") Then
-                    CvsTable.Rows(i).Item(13) = cmbC12.Text
-                    CvsTable.Rows(i).Item(14) = cmbC12.SelectedValue
+                    row.Item(13) = cmbC12.Text
+                    row.Item(14) = cmbC12.SelectedValue
                 End If
                 'Datagrid更新（備考）
-                If Not (txtMemo.Text = "") Then CvsTable.Rows(i).Item(15) = txtMemo.Text
+                If Not (txtMemo.Text = "") Then row.Item(15) = txtMemo.Text
 
             End If
 

@@ -208,6 +208,16 @@ Public Class OnlineTests
                                   "分類項目=食費|内訳内容=パン|単価=￥250|数=1|単位=個|合計=￥250|購入日=2024/05/04|利用者=太郎|購入先=スーパーA|支払口座=現金|備考="},
                                  Shown(page.DataGridView1))
 
+                    ' Sorted by 内訳内容, the first row is パン: a batch set on it alone reaches it.
+                    page.DataGridView1.Sort(page.DataGridView1.Columns(3), System.ComponentModel.ListSortDirection.Ascending)
+                    page.DataGridView1.Rows(0).Cells(0).Value = True
+                    page.txtMemo.Text = "パンだけ"
+                    page.BathSet.PerformClick()
+                    Assert.Equal({"分類項目=食費|内訳内容=パン|単価=￥250|数=1|単位=個|合計=￥250|購入日=2024/05/04|利用者=太郎|購入先=スーパーA|支払口座=現金|備考=パンだけ",
+                                  "分類項目=食費|内訳内容=牛乳|単価=￥198|数=2|単位=個|合計=￥396|購入日=2024/05/03|利用者=太郎|購入先=スーパーA|支払口座=現金|備考=朝食用"},
+                                 Shown(page.DataGridView1))
+                    CType(page.DataGridView1.DataSource, DataTable).DefaultView.Sort = ""
+
                     page.allcheck.PerformClick()
                     AnswerCategory("日用品")
                     page.Button1.PerformClick()

@@ -158,6 +158,10 @@ Public Class ReportPagesTests
                 Assert.Equal("2月|" & C(0) & "|" & C(1500) & "|" & C(-1500), Row(page.DataGridView3, 1))
                 Assert.Equal("7月|" & C(20000) & "|" & C(0) & "|" & C(20000), Row(page.DataGridView3, 6))
                 Assert.Equal("合計|" & C(20000) & "|" & C(4500) & "|" & C(15500), Row(page.DataGridView3, 12))
+                ' The total row stands for no account: the months shown stay.
+                DoubleClick(page.DataGridView1, 3, 1)
+                Assert.Equal("財布", page.lblAccount.Text)
+                Assert.Equal("合計|" & C(20000) & "|" & C(4500) & "|" & C(15500), Row(page.DataGridView3, 12))
                 Assert.Empty(Seen)
             End Sub)
     End Sub
